@@ -1,0 +1,331 @@
+Imports System.Windows.Forms
+
+Public Class frmOption
+    ''' <summary>
+    ''' True only after OK. Cancel sets it False.
+    ''' </summary>
+    Public done As Boolean
+
+    Private Sub frmOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim strTemp, arrAuto() As String
+
+        '基本タブ
+        cboxAutoIndent.Checked = SettingData.AutoIndent
+        cboxTabToSpace.Checked = SettingData.IndentSpace
+        tboxTabNum.Text = CStr(SettingData.IndentTabNum)
+
+        ' A stored name not among the three items leaves nothing selected.
+        comboxEncIn.SelectedItem = SettingData.EncNameIn
+        comboxEncOut.SelectedItem = SettingData.EncNameOut
+
+        cboxAutoPos.Checked = SettingData.MemoOptLastPos
+        cboxFold.Checked = SettingData.MemoOptFold
+
+        ' Colours are kept as ARGB integers and written back with ToArgb on OK.
+        btnMemoBackColor.BackColor = Color.FromArgb(SettingData.MemoOptBackColor)
+        btnTabBackColor.BackColor = Color.FromArgb(SettingData.SelectTabBackColor)
+        btnTabTextColor.ForeColor = Color.FromArgb(SettingData.SelectTabTextColor)
+        cboxOpenLastMemo.Checked = SettingData.OpenLastMemo
+
+        ' The disabled controls still hold the loaded values, so OK writes them back unchanged.
+        If SettingData.License.Level = 0 Then
+            cboxStartPass.Enabled = False
+            btnSetStartPass.Enabled = False
+            lblSecMess.Enabled = False
+            comboxEncIn.Enabled = False
+            comboxEncOut.Enabled = False
+        End If
+
+        ' An unmatched stored value leaves no item selected, and OK then stores whatever
+        ' SelectedItem holds.
+        Select Case SettingData.MemoListView
+            Case "大きなアイコン"
+                comboxLVView.SelectedItem = "大きなアイコン"
+            Case "小さなアイコン"
+                comboxLVView.SelectedItem = "小さなアイコン"
+            Case "詳細"
+                comboxLVView.SelectedItem = "詳細"
+            Case "リスト"
+                comboxLVView.SelectedItem = "リスト"
+            Case "タイル"
+                comboxLVView.SelectedItem = "タイル"
+        End Select
+
+        cboxAutoInsertTemp.Checked = SettingData.MemoAutoInsertTemp
+        arrAuto = Split(SettingData.MemoAutoTemplate, "$$")
+
+        For Each strTemp In arrAuto
+            tboxAutoInsertTemp.Text &= strTemp & ControlChars.CrLf
+        Next
+        ' Each stored piece gets a CrLf appended, so the last two characters are trimmed. For
+        ' example "a$$b" builds "a" CrLf "b" CrLf, which is cut to "a" CrLf "b".
+        tboxAutoInsertTemp.Text = Mid(tboxAutoInsertTemp.Text, 1, tboxAutoInsertTemp.Text.Length - 2)
+
+        arrAuto = Split(SettingData.MemoOptTemplate1, "$$")
+        For Each strTemp In arrAuto
+            tboxTemplate1.Text &= strTemp & ControlChars.CrLf
+        Next
+        tboxTemplate1.Text = Mid(tboxTemplate1.Text, 1, tboxTemplate1.Text.Length - 2)
+
+        arrAuto = Split(SettingData.MemoOptTemplate2, "$$")
+        For Each strTemp In arrAuto
+            tboxTemplate2.Text &= strTemp & ControlChars.CrLf
+        Next
+        tboxTemplate2.Text = Mid(tboxTemplate2.Text, 1, tboxTemplate2.Text.Length - 2)
+
+        ' Items are numbered 1 to 13 with a sample of today's date. btnOK_Click parses the number
+        ' back, so keep the "N: " prefix.
+        comboxDateFormat.Items.Add("1: " & Format(Now, DateFormat(0)))
+        comboxDateFormat.Items.Add("2: " & Format(Now, DateFormat(1)))
+        comboxDateFormat.Items.Add("3: " & Format(Now, DateFormat(2)))
+        comboxDateFormat.Items.Add("4: " & Format(Now, DateFormat(3)))
+        comboxDateFormat.Items.Add("5: " & Format(Now, DateFormat(4)))
+        comboxDateFormat.Items.Add("6: " & Format(Now, DateFormat(5)))
+        comboxDateFormat.Items.Add("7: " & Format(Now, DateFormat(6)))
+        comboxDateFormat.Items.Add("8: " & Format(Now, DateFormat(7)))
+        comboxDateFormat.Items.Add("9: " & Format(Now, DateFormat(8)))
+        comboxDateFormat.Items.Add("10: " & Format(Now, DateFormat(9)))
+        comboxDateFormat.Items.Add("11: " & Format(Now, DateFormat(10)))
+        comboxDateFormat.Items.Add("12: " & Format(Now, DateFormat(11)))
+        comboxDateFormat.Items.Add("13: " & Format(Now, DateFormat(12)))
+        ' The stored number must be 0 to 12 to match the thirteen items.
+        comboxDateFormat.SelectedIndex = SettingData.MemoOptDateFormatNum
+
+        ' DrawItem is raised only in an owner-draw mode.
+        TabCon1.DrawMode = TabDrawMode.OwnerDrawFixed
+        AddHandler TabCon1.DrawItem, AddressOf TabCon1_DrawItem
+
+        ' This runs after the other controls are set. Checking the box raises CheckedChanged,
+        ' which prompts for a password when none is stored.
+        If SettingData.bStartPass = True Then
+            cboxStartPass.Checked = True
+        Else
+            cboxStartPass.Checked = False
+        End If
+
+    End Sub
+
+    Private Sub TabCon1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles TabCon1.DrawItem
+        Dim myTab As TabControl = CType(sender, TabControl)
+        Dim strText As String = myTab.TabPages(e.Index).Text
+        Dim sfmt As StringFormat
+        Dim br1, br2 As SolidBrush
+        Dim myRec As RectangleF
+
+        ' Only the exact Selected state gets the chosen colours. Any other state, including
+        ' Selected combined with other flags, draws black on light gray.
+        If e.State = DrawItemState.Selected Then
+            br1 = New SolidBrush(btnTabTextColor.ForeColor)
+            br2 = New SolidBrush(btnTabBackColor.BackColor)
+        Else
+            br1 = New SolidBrush(Color.Black)
+            br2 = New SolidBrush(Color.LightGray)
+        End If
+
+        sfmt = New StringFormat()
+        sfmt.Alignment = StringAlignment.Center
+        sfmt.LineAlignment = StringAlignment.Center
+
+        myRec = New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
+
+        e.Graphics.FillRectangle(br2, e.Bounds)
+        e.Graphics.DrawString(strText, e.Font, br1, myRec, sfmt)
+
+        br1.Dispose()
+        br2.Dispose()
+        sfmt.Dispose()
+    End Sub
+
+    Private Sub btnMemoBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim clrDlg As New ColorDialog
+
+        clrDlg.Color = btnMemoBackColor.BackColor
+        If clrDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+            btnMemoBackColor.BackColor = clrDlg.Color
+        End If
+    End Sub
+
+    Private Sub btnTabBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTabBackColor.Click
+        Dim clrDlg As New ColorDialog
+
+        clrDlg.Color = btnTabBackColor.BackColor
+        If clrDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+            btnTabBackColor.BackColor = clrDlg.Color
+            'ﾀﾌﾞの再描画のため
+            TabCon1.SelectTab(1)
+            TabCon1.SelectTab(0)
+        End If
+    End Sub
+
+    Private Sub btnTabTextColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTabTextColor.Click
+        Dim clrDlg As New ColorDialog
+
+        clrDlg.Color = btnTabTextColor.ForeColor
+        If clrDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+            btnTabTextColor.ForeColor = clrDlg.Color
+            'ﾀﾌﾞの再描画のため
+            TabCon1.SelectTab(1)
+            TabCon1.SelectTab(0)
+        End If
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Dim sName As String
+        Dim iPos As Integer
+
+        '基本タブ
+        SettingData.AutoIndent = cboxAutoIndent.Checked
+        SettingData.IndentSpace = cboxTabToSpace.Checked
+        ' Non-numeric text makes CInt throw after AutoIndent and IndentSpace are already written.
+        SettingData.IndentTabNum = CInt(tboxTabNum.Text)
+
+        SettingData.EncNameIn = CStr(comboxEncIn.SelectedItem)
+        SettingData.EncNameOut = CStr(comboxEncOut.SelectedItem)
+
+        SettingData.MemoOptLastPos = cboxAutoPos.Checked
+        SettingData.MemoOptFold = cboxFold.Checked
+
+        iPos = InStr(comboxDateFormat.Text, ":")
+        ' This reads the item number back from the "N: " prefix added in Load. For "3: ..." iPos
+        ' is 2, Mid gives "3", and the stored index is 2. An item must be selected, because an
+        ' empty Text gives iPos 0 and a negative Mid length.
+        SettingData.MemoOptDateFormatNum = CInt(Mid(comboxDateFormat.Text, 1, iPos - 1) - 1)
+
+        SettingData.OpenLastMemo = cboxOpenLastMemo.Checked
+
+        SettingData.MemoListView = CStr(comboxLVView.SelectedItem)
+
+        '定型文挿入
+        SettingData.MemoAutoInsertTemp = cboxAutoInsertTemp.Checked
+
+        sName = FormingText(tboxAutoInsertTemp.Text)
+        Do
+            iPos = InStr(sName, ControlChars.CrLf)
+            If iPos <= 0 Then Exit Do
+            ' This reverses the load step: each line break is stored as "$$". A literal "$$" typed
+            ' into a template therefore comes back as a line break on the next load.
+            sName = Mid(sName, 1, iPos - 1) & "$$" & Mid(sName, iPos + ControlChars.CrLf.Length)
+        Loop
+        SettingData.MemoAutoTemplate = sName
+
+        sName = FormingText(tboxTemplate1.Text)
+        Do
+            iPos = InStr(sName, ControlChars.CrLf)
+            If iPos <= 0 Then Exit Do
+            sName = Mid(sName, 1, iPos - 1) & "$$" & Mid(sName, iPos + ControlChars.CrLf.Length)
+        Loop
+        SettingData.MemoOptTemplate1 = sName
+
+        sName = FormingText(tboxTemplate2.Text)
+        Do
+            iPos = InStr(sName, ControlChars.CrLf)
+            If iPos <= 0 Then Exit Do
+            sName = Mid(sName, 1, iPos - 1) & "$$" & Mid(sName, iPos + ControlChars.CrLf.Length)
+        Loop
+        SettingData.MemoOptTemplate2 = sName
+
+        'カスタマイズ
+        SettingData.MemoOptBackColor = btnMemoBackColor.BackColor.ToArgb
+        SettingData.SelectTabBackColor = btnTabBackColor.BackColor.ToArgb
+        SettingData.SelectTabTextColor = btnTabTextColor.ForeColor.ToArgb
+
+        'セキュリティ
+        SettingData.bStartPass = cboxStartPass.Checked
+
+        done = True
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Normalises line breaks to CrLf. It splits on LF and strips any CR left in each piece, so "a"
+    ''' LF "b" CR LF "c" becomes "a" CrLf "b" CrLf "c". A lone CR is removed rather than kept as a
+    ''' break.
+    ''' </summary>
+    Private Function FormingText(ByVal str As String) As String
+        Dim iPos, i As Integer
+        Dim strText() As String
+        Dim strTemp As String
+        Dim strRet As String = ""
+
+        strTemp = str
+
+        ' Returning early keeps the final Mid from getting a length of -2.
+        If strTemp = "" Then
+            Return strTemp
+        End If
+
+        strText = Split(strTemp, vbLf)
+        For i = 0 To strText.Count - 1
+            strTemp = strText(i)
+            Do
+                iPos = InStr(strTemp, ControlChars.CrLf)
+                If iPos <= 0 Then Exit Do
+                strTemp = Mid(strTemp, 1, iPos - 1) & Mid(strTemp, iPos + ControlChars.CrLf.Length)
+            Loop
+
+            Do
+                iPos = InStr(strTemp, vbCr)
+                If iPos <= 0 Then Exit Do
+                strTemp = Mid(strTemp, 1, iPos - 1) & Mid(strTemp, iPos + vbCr.Length)
+            Loop
+
+            Do
+                iPos = InStr(strTemp, vbLf)
+                If iPos <= 0 Then Exit Do
+                strTemp = Mid(strTemp, 1, iPos - 1) & Mid(strTemp, iPos + vbLf.Length)
+            Loop
+            strRet &= strTemp & ControlChars.CrLf
+        Next
+
+        Return Mid(strRet, 1, strRet.Length - 2)
+    End Function
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        done = False
+        Close()
+    End Sub
+
+    Private Sub btnSetStartPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetStartPass.Click
+        Dim btnClick As Button = CType(sender, Button)
+        If btnClick.Name = "btnSetStartPass" Then
+            SetKey("StartPass")
+        Else
+            SetKey("EncryptKey")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This fires on both check and uncheck, and asks for a start password whenever none is stored.
+    ''' </summary>
+    Private Sub cboxStartPass_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboxStartPass.CheckedChanged
+        If SettingData.StartPass = "" Then
+            SetKey("StartPass")
+        End If
+    End Sub
+
+    Private Sub cboxEncrypt_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If SettingData.EncryptKey = "" Then
+            SetKey("EncryptKey")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The new key is written to SettingData at once, not on OK, so pressing Cancel on this form
+    ''' does not undo it.
+    ''' </summary>
+    Private Sub SetKey(ByVal keyType As String)
+        Dim dlg As New frmEncryptMemo
+        dlg.KeyType = keyType
+        dlg.ShowDialog()
+
+        If dlg.done Then
+            If keyType = "StartPass" Then
+                SettingData.StartPass = dlg.KeyNew
+            Else
+                SettingData.EncryptKey = dlg.KeyNew
+            End If
+        End If
+        dlg.Dispose()
+    End Sub
+
+End Class
