@@ -374,7 +374,7 @@ Partial Public Class frmMain
         isl.Save()
 
         ' Releases the COM reference to the shortcut object once it is saved.
-        ReleaseComObject(isl)
+        If IsComObject(isl) Then ReleaseComObject(isl)
 
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class frmMain
     'listviews関連(タブコントロールの移動でListviewが行Sortされる)
     '
     ':::::TreeView、ListView設定用変数
-    Friend WithEvents lvLargeImageList, lvSmallImageList As ImageList     'Listview の大小イメージリスト
+    Friend WithEvents lvLargeImageList As ImageList     'Listview の大小イメージリスト
     '======================================================================================
     '   : Listview列情報を格納するための配列の定義
     '======================================================================================

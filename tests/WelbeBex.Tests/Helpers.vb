@@ -1,0 +1,75 @@
+''' <summary>
+''' Shared by the tests: a data folder to work on, the main window made and loaded as the program
+''' makes it (My.Forms), and answers to the message boxes that a job shows.
+''' </summary>
+Public Module Helpers
+    Public ReadOnly Messages As New List(Of String)
+
+    ''' <summary>A new data folder; each memo is "category\title|text" and gets a .dmt and a .set.</summary>
+    Public Function NewDataFolder(ByVal ParamArray memos() As String) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "wbtest" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim n As Integer = 0
+        For Each memo As String In memos
+            Dim parts() As String = memo.Split("|"c)
+            Dim categ As String = Path.Combine(folder, parts(0).Split("\"c)(0))
+            Directory.CreateDirectory(categ)
+            If parts(0).Contains("\") Then
+                n += 1
+                Dim name As String = Path.Combine(categ, "2026121500000" & n)
+                Dim rtb As New RichTextBox With {.Text = If(parts.Length > 1, parts(1), "")}
+                rtb.SaveFile(name & ".dmt")
+                File.WriteAllLines(name & ".set", {"Title=" & parts(0).Split("\"c)(1), "Tags="}, Text.Encoding.UTF8)
+            End If
+        Next
+        Return folder
+    End Function
+
+    ''' <summary>Writes the settings that point at folder, then makes, shows and loads frmMain.</summary>
+    Public Function StartMain(ByVal folder As String) As frmMain
+        SettingData = New SettingDt With {.DataFolder = folder}
+        WriteSettings()
+        Dim main As frmMain = WelbeBex.My.MyProject.Forms.frmMain
+        main.Show()
+        Pump(300)
+        Return main
+    End Function
+
+    ''' <summary>Closes the main window as the user does (settings and orders are written), then removes Setting.dat.</summary>
+    Public Sub CloseMain()
+        WelbeBex.My.MyProject.Forms.frmMain.Close()
+        Pump(100)
+        File.Delete(Path.Combine(Application.StartupPath, "Setting.dat"))
+    End Sub
+
+    Public Sub Pump(ByVal ms As Integer)
+        Dim until As Date = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; every message box it opens is closed with answer and its text added to Messages.
+    ''' </summary>
+    Public Sub Answering(ByVal answer As DialogResult, ByVal action As Action)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                       If box.GetType().Name = "MessageBoxForm" Then
+                                           Dim field = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           Messages.Add(CStr(field.GetValue(box)))
+                                           box.DialogResult = answer
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+End Module
