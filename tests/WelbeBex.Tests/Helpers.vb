@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Shared by the tests: a data folder to work on, the main window made and loaded as the program
 ''' makes it (My.Forms), and answers to the message boxes that a job shows.
