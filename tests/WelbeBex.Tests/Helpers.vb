@@ -74,4 +74,28 @@ Public Module Helpers
             timer.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Runs action; every form of type T that it shows (a dialog of the program) is handed once to answer,
+    ''' which fills it in and closes it.
+    ''' </summary>
+    Public Sub Answering(Of T As Form)(ByVal answer As Action(Of T), ByVal action As Action)
+        Dim answered As New List(Of Form)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each shown As T In Application.OpenForms.OfType(Of T)().ToArray()
+                                       If shown.Visible AndAlso Not answered.Contains(shown) Then
+                                           answered.Add(shown)
+                                           answer(shown)
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
 End Module
