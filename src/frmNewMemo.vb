@@ -204,6 +204,7 @@ Public Class frmNewMemo
         fp = rtboxContents.EnableAutoDragDrop
 
         onLoading = False
+        Paste_Enable()
 
     End Sub
 
@@ -761,7 +762,7 @@ Public Class frmNewMemo
             Exit Sub
         End If
         ' クリップボード内のデータオブジェクトを取得する
-        Dim data As IDataObject = Clipboard.GetDataObject()
+        Dim data As IDataObject = If(Clipboard.GetDataObject(), New DataObject()) ' Mono gives Nothing for an empty clipboard
         ' Keep these formats the same as in menuPaste_Click, or the paste commands could be
         ' enabled for data that paste then rejects.
         If data.GetDataPresent(DataFormats.Text) _
@@ -806,13 +807,14 @@ Public Class frmNewMemo
                                                                                                     menuCopy.Click, 
                                                                                                     tsbtnCopy.Click
         rtboxContents.Copy()
+        Paste_Enable()
     End Sub
 
     Private Sub menuPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmenuPaste.Click, 
                                                                                                     menuPaste.Click, 
                                                                                                     tsbtnPaste.Click
         ' クリップボード内のデータオブジェクトを取得する
-        Dim data As IDataObject = Clipboard.GetDataObject()
+        Dim data As IDataObject = If(Clipboard.GetDataObject(), New DataObject()) ' Mono gives Nothing for an empty clipboard
         If data.GetDataPresent(DataFormats.Text) _
          Or data.GetDataPresent(DataFormats.UnicodeText) _
          Or data.GetDataPresent(DataFormats.Bitmap) _

@@ -51,4 +51,48 @@ Public Class EditorTests
             CloseMain()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub UndoRedoCopyPaste()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|hello world"))
+        Try
+            Clipboard.Clear()
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            Assert.False(ed.tsbtnUndo.Enabled OrElse ed.menuReDo.Enabled OrElse ed.tsbtnPaste.Enabled OrElse ed.cmenuPaste.Enabled)
+            r.Select(0, 5)
+            ed.cmenuCopy.PerformClick()
+            Assert.True(ed.menuPaste.Enabled AndAlso ed.cmenuPaste.Enabled AndAlso ed.tsbtnPaste.Enabled)
+            r.Select(11, 0)
+            ed.tsbtnPaste.PerformClick()
+            r.Select(0, 2)
+            ed.menuCopy.PerformClick()
+            r.Select(0, 0)
+            ed.cmenuPaste.PerformClick()
+            r.Select(0, 1)
+            ed.tsbtnCopy.PerformClick()
+            r.Select(0, 0)
+            ed.menuPaste.PerformClick()
+            Assert.Equal("hhehello worldhello", r.Text.TrimEnd())
+            Clipboard.Clear()
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() ed.menuPaste.PerformClick())
+            Assert.Equal({"貼付けできるデータがありません！"}, Messages)
+
+            ' Mono's own undo of a paste does nothing and its redo redoes another step: text is checked for the undo only.
+            SettingData.MemoOptDateFormatNum = 6
+            ed.tsbtnInsertDate.PerformClick()
+            Dim today As String = Format(Now, "yyyy/MM/dd")
+            Assert.Contains(today, r.Text)
+            Assert.True(ed.menuUnDo.Enabled AndAlso ed.tsbtnUndo.Enabled AndAlso Not ed.tsbtnReDo.Enabled)
+            ed.tsbtnUndo.PerformClick()
+            Assert.DoesNotContain(today, r.Text)
+            Assert.True(ed.menuReDo.Enabled AndAlso ed.tsbtnReDo.Enabled)
+            ed.menuReDo.PerformClick()
+            Assert.True(ed.menuUnDo.Enabled)
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
 End Class
