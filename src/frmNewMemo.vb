@@ -940,12 +940,12 @@ Public Class frmNewMemo
             If SettingData.AutoIndent Then
 
                 If idx = 0 Then
-                    ' 0行目の場合，上記で取得した位置はそのまま使用できる
+                    ' 0行目の場合，上記で取得した位置に +1 すれば下の行と同じ数え方になる
                     If rtboxContents.SelectionStart = 0 Then
                         ' ０行目の先頭にいる場合 何もしない(そのまま挿入実行）
                         GoTo INSERTPROC
                     Else
-                        fst = rtboxContents.SelectionStart
+                        fst = rtboxContents.SelectionStart + 1
                     End If
                 Else
                     If wLine = "" Then

@@ -95,4 +95,39 @@ Public Class EditorTests
             CloseMain()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DateAndTemplates()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|x", "c\新規タイトル|y"))
+        Try
+            SettingData.MemoOptDateFormatNum = 8
+            SettingData.MemoAutoInsertTemp = True
+            SettingData.MemoAutoTemplate = "作成 $Date$$-"
+            SettingData.AutoIndent = True
+            main.menuAddMemo.PerformClick()
+            Pump(200)
+            Dim ed As frmNewMemo = Application.OpenForms.OfType(Of frmNewMemo)().Last()
+            Dim r As RichTextBox = Rtb(ed)
+            Dim today As String = Format(Now, "yyyy年MM月dd日(ddd)")
+            Assert.Equal("作成 " & today & vbLf & "-", r.Text.Replace(vbCr, ""))
+            Assert.Equal("新規タイトル(2)", ed.tboxTitle.Text)
+
+            SettingData.MemoOptTemplate1 = "a$$b"
+            SettingData.MemoOptTemplate2 = "$Date"
+            r.Text = "  "
+            r.Select(2, 0)
+            ed.menuInsertTemplate1.PerformClick()
+            r.Text = r.Text & vbLf & vbTab & " "
+            r.Select(r.TextLength, 0)
+            ed.tsbtnInsertTemplate1.PerformClick()
+            ed.cmenuInsertTemplate2.PerformClick()
+            ed.menuInsertDate.PerformClick()
+            Assert.Equal("  a" & vbLf & "  b" & vbLf & vbTab & " a" & vbLf & vbTab & " b" & today & vbLf & today, r.Text.Replace(vbCr, ""))
+            ed.Close()
+            Pump(100)
+            Assert.Contains(main.listViews(0).Items.Cast(Of ListViewItem), Function(i) i.Text = "新規タイトル(2)")
+        Finally
+            CloseMain()
+        End Try
+    End Sub
 End Class
