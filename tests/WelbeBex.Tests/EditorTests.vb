@@ -12,6 +12,14 @@ Public Class EditorTests
         Return CType(ed.Controls.Find("rtboxContents", True)(0), RichTextBox)
     End Function
 
+    ''' <summary>A key as the message loop hands it on: PreProcessMessage, then WM_KEYDOWN and WM_CHAR.</summary>
+    Private Shared Sub Press(ByVal c As Control, ByVal k As Keys, ByVal ch As Char)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each m As Message In {Message.Create(c.Handle, &H100, New IntPtr(k), IntPtr.Zero), Message.Create(c.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)}
+            If Not c.PreProcessMessage(m) Then wndProc.Invoke(c, {m})
+        Next
+    End Sub
+
     Private Shared Function SetLines(ByVal ed As frmNewMemo) As String()
         Return File.ReadAllLines(Path.ChangeExtension(ed.FileName, ".set"))
     End Function
@@ -126,6 +134,28 @@ Public Class EditorTests
             ed.Close()
             Pump(100)
             Assert.Contains(main.listViews(0).Items.Cast(Of ListViewItem), Function(i) i.Text = "新規タイトル(2)")
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EnterKeepsIndentTabTypesSpaces()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|"))
+        Try
+            SettingData.AutoIndent = True
+            SettingData.IndentSpace = True
+            SettingData.IndentTabNum = 3
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            r.Text = "  x"
+            r.Select(3, 0)
+            Press(r, Keys.Return, vbCr)
+            Press(r, Keys.Y, "y")
+            Press(r, Keys.Tab, vbTab)
+            Press(r, Keys.Z, "z")
+            Assert.Equal("  x" & vbLf & "  y   z", r.Text.TrimEnd(vbLf))
+            ed.Close()
         Finally
             CloseMain()
         End Try
