@@ -166,8 +166,8 @@ Public Class frmSearchMemo
         comboxContents.Text = Module1.MemoSearchContents
 
         '内容コンボに呼び出しデータの入力
-        If MemoSearchContentsAndOr <> "" Then
-            comboxContentsAndOr.SelectedItem = MemoSearchContentsAndOr
+        If SettingData.MemoSearchContentsAndOr <> "" Then
+            comboxContentsAndOr.SelectedItem = SettingData.MemoSearchContentsAndOr
         Else
             comboxContentsAndOr.SelectedIndex = 0
         End If
@@ -182,8 +182,8 @@ Public Class frmSearchMemo
         comboxAttachFiles.Text = MemoSearchAttachFiles
 
         '添付ファイル名コンボに呼び出しデータの入力
-        If MemoSearchAttachFilesAndOr <> "" Then
-            comboxAttachFilesAndOr.SelectedItem = MemoSearchAttachFilesAndOr
+        If SettingData.MemoSearchAttachFilesAndOr <> "" Then
+            comboxAttachFilesAndOr.SelectedItem = SettingData.MemoSearchAttachFilesAndOr
         Else
             comboxAttachFilesAndOr.SelectedIndex = 0
         End If
@@ -198,8 +198,8 @@ Public Class frmSearchMemo
         comboxDateFrom.Text = MemoSearchDateFrom
 
         '日付コンボに呼び出しデータの入力
-        If MemoSearchDateTypeFrom <> "" Then
-            comboxDateTypeFrom.SelectedItem = MemoSearchDateTypeFrom
+        If SettingData.MemoSearchDateTypeFrom <> "" Then
+            comboxDateTypeFrom.SelectedItem = SettingData.MemoSearchDateTypeFrom
         Else
             comboxDateTypeFrom.SelectedIndex = 0
         End If
@@ -214,8 +214,8 @@ Public Class frmSearchMemo
         comboxDateTo.Text = MemoSearchDateTo
 
         '日付コンボに呼び出しデータの入力
-        If MemoSearchDateTypeTo <> "" Then
-            comboxDateTypeTo.SelectedItem = MemoSearchDateTypeTo
+        If SettingData.MemoSearchDateTypeTo <> "" Then
+            comboxDateTypeTo.SelectedItem = SettingData.MemoSearchDateTypeTo
         Else
             comboxDateTypeTo.SelectedIndex = 0
         End If
@@ -358,19 +358,19 @@ Public Class frmSearchMemo
             Next
             '列幅の設定を設定データに保存(動的部分)
             For i = 0 To ResultColHeaders.Count - 1
-                If ResultColHeaders(i).Name = "ch_タイトル" Then
+                If ResultColHeaders(i).Name Like "ch_タイトル：*" Then
                     SettingData.MemoSearchcolHeadWTitle = ResultColHeaders(i).Width
                 End If
-                If ResultColHeaders(i).Name = "ch_サブタイトル" Then
+                If ResultColHeaders(i).Name Like "ch_サブタイトル：*" Then
                     SettingData.MemoSearchcolHeadWSubTitle = ResultColHeaders(i).Width
                 End If
-                If ResultColHeaders(i).Name = "ch_タグ" Then
+                If ResultColHeaders(i).Name Like "ch_タグ：*" Then
                     SettingData.MemoSearchcolHeadWTag = ResultColHeaders(i).Width
                 End If
-                If ResultColHeaders(i).Name = "ch_内容" Then
+                If ResultColHeaders(i).Name Like "ch_内容：*" Then
                     SettingData.MemoSearchcolHeadWContents = ResultColHeaders(i).Width
                 End If
-                If ResultColHeaders(i).Name = "ch_添付ファイル名" Then
+                If ResultColHeaders(i).Name Like "ch_添付ファイル名：*" Then
                     SettingData.MemoSearchcolHeadWAttachFiles = ResultColHeaders(i).Width
                 End If
                 If InStr(ResultColHeaders(i).Name, "～") <> 0 Then
