@@ -1146,7 +1146,7 @@ Public Module Module1
             Return "先頭文字にはスペースを入れないでください！"
         End If
 
-        If Mid(strPW, strPW.Length, 1) = " " Then
+        If Right(strPW, 1) = " " Then
             Return "最後尾文字にはスペースを入れないでください！"
         End If
 

@@ -136,7 +136,7 @@ Public Class frmOption
         sfmt.Dispose()
     End Sub
 
-    Private Sub btnMemoBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnMemoBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMemoBackColor.Click
         Dim clrDlg As New ColorDialog
 
         clrDlg.Color = btnMemoBackColor.BackColor
