@@ -270,7 +270,7 @@ Public Module Module1
         Dim i As Integer
 
         Dim datSR As New StreamReader(datFileName & ".set", Encoding.UTF8)
-        Dim lines As String() = Split(datSR.ReadToEnd, vbCrLf)
+        Dim lines As String() = Split(datSR.ReadToEnd.Replace(vbCr, ""), vbLf)
 
         datSR.Close()
 
@@ -300,7 +300,7 @@ Public Module Module1
         If Not File.Exists(datFileName & ".set") Then Return
 
         Dim datSR As New StreamReader(datFileName & ".set", Encoding.UTF8)
-        Dim lines As String() = Split(datSR.ReadToEnd, vbCrLf)
+        Dim lines As String() = Split(datSR.ReadToEnd.Replace(vbCr, ""), vbLf)
 
         datSR.Close()
 

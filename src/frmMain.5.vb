@@ -257,7 +257,7 @@ Partial Public Class frmMain
         frm.Dispose()
     End Sub
 
-    Private Sub cmenuDeleteCateg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmenuDelCateg.Click, tsbtnDelCateg.Click
+    Private Sub cmenuDeleteCateg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmenuDelCateg.Click, tsbtnDelCateg.Click, menuDelCateg.Click
         Dim di As DirectoryInfo
         Dim fiArr() As FileInfo
         Dim i As Integer
@@ -312,6 +312,8 @@ Partial Public Class frmMain
 
             '元分類のタブを削除
             TabConMain.TabPages.RemoveAt(TabConMain.SelectedIndex)
+            listViews = listViews.Where(Function(lv) lv.Name <> "lv" & Category).ToArray()
+            handleTabChanged()
             '新たな構造体を定義
             ReDim MemoOrders(TabConMain.TabPages.Count - 1)
             j = 0
@@ -333,7 +335,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub menuDeleteMemo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmenuDelMemo.Click, tsbtnDelMemo.Click
+    Private Sub menuDeleteMemo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmenuDelMemo.Click, tsbtnDelMemo.Click, menuDelMemo.Click
         Dim i As Integer
         Dim isOpened As Boolean
         Dim FileName As String
@@ -349,8 +351,7 @@ Partial Public Class frmMain
                 If listViews(i).SelectedItems.Count = 1 Then
                     OnMenuListView = True
                     For Each FileName In OpenMemos
-                        listViews(i).SelectedItems(0).SubItems(5).Text = FileName
-                        isOpened = True
+                        If listViews(i).SelectedItems(0).SubItems(5).Text = FileName Then isOpened = True
                     Next
                     Exit For
                 End If

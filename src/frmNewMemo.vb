@@ -249,12 +249,6 @@ Public Class frmNewMemo
             End If
 
             EditPos = rtboxContents.SelectionStart
-            ' Size and dates are read here, before the RTF save below. A modified memo therefore
-            ' shows values from before this save.
-            Dim fi As New IO.FileInfo(FileName)
-            Me.fileSize = size_disp(fi.Length)
-            Me.CreateDate = Format(fi.CreationTime, "yyyy/MM/dd")
-            Me.UpdateDate = Format(fi.LastWriteTime, "yyyy/MM/dd")
             Me.Tags = Me.comboxTags.Text
             Me.Title = Me.tboxTitle.Text
 
@@ -264,6 +258,10 @@ Public Class frmNewMemo
             If rtboxContents.Modified = True Then
                 Me.rtboxContents.SaveFile(FileName, RichTextBoxStreamType.RichText)
             End If
+            Dim fi As New IO.FileInfo(FileName)
+            Me.fileSize = size_disp(fi.Length)
+            Me.CreateDate = Format(fi.CreationTime, "yyyy/MM/dd")
+            Me.UpdateDate = Format(fi.LastWriteTime, "yyyy/MM/dd")
             If Create = True Then
                 'メイン画面のリストビューにアイテムを追加
                 wItem = New ListViewItem
@@ -323,7 +321,7 @@ Public Class frmNewMemo
                             ' tab is the selected one.
                             If frmMain.TabConMain.SelectedTab.Text <> Category Then
                             Else
-                                frmMain.dispMemo(wItem2.SubItems(5).Text, wItem2.Text, wItem2.SubItems(1).Text)
+                                frmMain.dispMemo(wItem2.SubItems(5).Text, wItem2.Text, Tags)
                                 wItem2.Selected = True
                             End If
                             Exit For
