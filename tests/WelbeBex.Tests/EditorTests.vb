@@ -20,6 +20,30 @@ Public Class EditorTests
         Next
     End Sub
 
+    ''' <summary>Runs action; Mono's file dialog that it shows gets fileName typed in and Open (or Save) clicked.</summary>
+    Private Shared Sub AnsweringFile(ByVal fileName As String, ByVal action As Action)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible).ToArray()
+                                       dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                                       dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Sub Drop(ByVal c As Control, ByVal ParamArray files() As String)
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+        For Each name As String In {"OnDragEnter", "OnDragDrop"}
+            c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+        Next
+    End Sub
+
     Private Shared Function SetLines(ByVal ed As frmNewMemo) As String()
         Return File.ReadAllLines(Path.ChangeExtension(ed.FileName, ".set"))
     End Function
@@ -155,6 +179,43 @@ Public Class EditorTests
             Press(r, Keys.Tab, vbTab)
             Press(r, Keys.Z, "z")
             Assert.Equal("  x" & vbLf & "  y   z", r.Text.TrimEnd(vbLf))
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImagesDropsAndFileLinks()
+        Dim folder As String = NewDataFolder("c\m|")
+        Dim png As String = Path.Combine(folder, "pic.png")
+        Using bmp As New Bitmap(8, 8)
+            bmp.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim txt As String = Path.Combine(folder, "note.txt")
+        File.WriteAllText(txt, "from file")
+        Dim main As frmMain = StartMain(folder)
+        Try
+            SettingData.EncNameIn = "utf-8"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            AnsweringFile(png, Sub() ed.menuInsertImage.PerformClick())
+            ' Mono's RichTextBox cannot hold an image: the picture goes as far as the clipboard, and a dropped one gets the message.
+            Assert.True(Clipboard.ContainsImage())
+            Assert.Equal(folder, SettingData.ImageFolder)
+            Drop(r, txt)
+            Assert.Contains("from file", r.Text)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           Drop(r, png)
+                                           Drop(r, txt, png)
+                                           Drop(r, Path.Combine(folder, "c"))
+                                       End Sub)
+            Assert.Equal({"イメージのドロップはできませんでした！", "ドラッグ＆ドロップするファイルを１つにしてください。", "ファイル拡張子が見つかりません。"}, Messages)
+            r.Text = ""
+            AnsweringFile(txt, Sub() ed.menuInsertFileLink.PerformClick())
+            Assert.Equal("note.txt：" & New Uri(txt).AbsoluteUri, r.Text.TrimEnd())
+            Assert.Equal(folder, SettingData.FileLinkFolder)
             ed.Close()
         Finally
             CloseMain()
