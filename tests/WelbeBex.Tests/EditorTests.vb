@@ -20,13 +20,14 @@ Public Class EditorTests
         Next
     End Sub
 
-    ''' <summary>Runs action; Mono's file dialog that it shows gets fileName typed in and Open (or Save) clicked.</summary>
-    Private Shared Sub AnsweringFile(ByVal fileName As String, ByVal action As Action)
+    ' Runs action; each of Mono's common dialogs (file, font) that it shows is handed once to answer.
+    Private Shared Sub AnsweringDialog(ByVal answer As Action(Of Form), ByVal action As Action)
+        Dim answered As New List(Of Form)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible).ToArray()
-                                       dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                                       dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                   For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso Not answered.Contains(f)).ToArray()
+                                       answered.Add(dlg)
+                                       answer(dlg)
                                    Next
                                End Sub
         timer.Start()
@@ -35,6 +36,26 @@ Public Class EditorTests
         Finally
             timer.Dispose()
         End Try
+    End Sub
+
+    ' Types fileName into a file dialog and clicks Open (or Save).
+    Private Shared Function FileAnswer(ByVal fileName As String) As Action(Of Form)
+        Return Sub(dlg)
+                   dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                   dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    ' Picks size 14 (and green where the dialog shows colours) in a font dialog and clicks OK.
+    Private Shared Sub FontAnswer(ByVal dlg As Form)
+        Dim sizes As ListBox = dlg.Controls.OfType(Of ListBox).First(Function(l) l.Items.Cast(Of Object).Any(Function(i) i.ToString() = "14"))
+        sizes.SelectedIndex = sizes.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList().IndexOf("14")
+        For Each box As Control In dlg.Controls
+            For Each colors As ComboBox In box.Controls.OfType(Of ComboBox).Where(Function(c) c.Visible AndAlso c.GetType().Name = "ColorComboBox")
+                colors.SelectedIndex = 2
+            Next
+        Next
+        dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
     End Sub
 
     Private Shared Sub Drop(ByVal c As Control, ByVal ParamArray files() As String)
@@ -199,7 +220,7 @@ Public Class EditorTests
             SettingData.EncNameIn = "utf-8"
             Dim ed As frmNewMemo = OpenMemo(main, "m")
             Dim r As RichTextBox = Rtb(ed)
-            AnsweringFile(png, Sub() ed.menuInsertImage.PerformClick())
+            AnsweringDialog(FileAnswer(png), Sub() ed.menuInsertImage.PerformClick())
             ' Mono's RichTextBox cannot hold an image: the picture goes as far as the clipboard, and a dropped one gets the message.
             Assert.True(Clipboard.ContainsImage())
             Assert.Equal(folder, SettingData.ImageFolder)
@@ -213,9 +234,37 @@ Public Class EditorTests
                                        End Sub)
             Assert.Equal({"イメージのドロップはできませんでした！", "ドラッグ＆ドロップするファイルを１つにしてください。", "ファイル拡張子が見つかりません。"}, Messages)
             r.Text = ""
-            AnsweringFile(txt, Sub() ed.menuInsertFileLink.PerformClick())
+            AnsweringDialog(FileAnswer(txt), Sub() ed.menuInsertFileLink.PerformClick())
             Assert.Equal("note.txt：" & New Uri(txt).AbsoluteUri, r.Text.TrimEnd())
             Assert.Equal(folder, SettingData.FileLinkFolder)
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub FontOfSelectionAndOfAll()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|abcdef"))
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            r.Select(1, 0)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() ed.tsbtnSelectionFont.PerformClick())
+            Assert.Equal({"文字列が選択されてません！"}, Messages)
+            r.Select(0, 3)
+            AnsweringDialog(AddressOf FontAnswer, Sub() ed.menutSelectionFont.PerformClick())
+            r.Select(1, 1)
+            Assert.Equal(14, r.SelectionFont.Size)
+            Assert.Equal(Color.Green.ToArgb(), r.SelectionColor.ToArgb())
+            r.Select(4, 1)
+            Assert.NotEqual(14, r.SelectionFont.Size)
+            Messages.Clear()
+            Answering(DialogResult.Cancel, Sub() ed.menuFontAll.PerformClick())
+            Assert.Equal(1, Messages.Count)
+            Assert.NotEqual(14, r.Font.Size)
+            AnsweringDialog(AddressOf FontAnswer, Sub() Answering(DialogResult.OK, Sub() ed.menuFontAll.PerformClick()))
+            Assert.Equal(14, r.Font.Size)
             ed.Close()
         Finally
             CloseMain()
