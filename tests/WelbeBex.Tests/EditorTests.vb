@@ -20,6 +20,51 @@ Public Class EditorTests
         Next
     End Sub
 
+    ' Runs action; each of Mono's common dialogs (file, font) that it shows is handed once to answer.
+    Private Shared Sub AnsweringDialog(ByVal answer As Action(Of Form), ByVal action As Action)
+        Dim answered As New List(Of Form)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso Not answered.Contains(f)).ToArray()
+                                       answered.Add(dlg)
+                                       answer(dlg)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    ' Types fileName into a file dialog and clicks Open (or Save).
+    Private Shared Function FileAnswer(ByVal fileName As String) As Action(Of Form)
+        Return Sub(dlg)
+                   dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                   dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    ' Picks size 14 (and green where the dialog shows colours) in a font dialog and clicks OK.
+    Private Shared Sub FontAnswer(ByVal dlg As Form)
+        Dim sizes As ListBox = dlg.Controls.OfType(Of ListBox).First(Function(l) l.Items.Cast(Of Object).Any(Function(i) i.ToString() = "14"))
+        sizes.SelectedIndex = sizes.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList().IndexOf("14")
+        For Each box As Control In dlg.Controls
+            For Each colors As ComboBox In box.Controls.OfType(Of ComboBox).Where(Function(c) c.Visible AndAlso c.GetType().Name = "ColorComboBox")
+                colors.SelectedIndex = 2
+            Next
+        Next
+        dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
+    Private Shared Sub Drop(ByVal c As Control, ByVal ParamArray files() As String)
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+        For Each name As String In {"OnDragEnter", "OnDragDrop"}
+            c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+        Next
+    End Sub
+
     Private Shared Function SetLines(ByVal ed As frmNewMemo) As String()
         Return File.ReadAllLines(Path.ChangeExtension(ed.FileName, ".set"))
     End Function
@@ -155,6 +200,71 @@ Public Class EditorTests
             Press(r, Keys.Tab, vbTab)
             Press(r, Keys.Z, "z")
             Assert.Equal("  x" & vbLf & "  y   z", r.Text.TrimEnd(vbLf))
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImagesDropsAndFileLinks()
+        Dim folder As String = NewDataFolder("c\m|")
+        Dim png As String = Path.Combine(folder, "pic.png")
+        Using bmp As New Bitmap(8, 8)
+            bmp.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim txt As String = Path.Combine(folder, "note.txt")
+        File.WriteAllText(txt, "from file")
+        Dim main As frmMain = StartMain(folder)
+        Try
+            SettingData.EncNameIn = "utf-8"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            AnsweringDialog(FileAnswer(png), Sub() ed.menuInsertImage.PerformClick())
+            ' Mono's RichTextBox cannot hold an image: the picture goes as far as the clipboard, and a dropped one gets the message.
+            Assert.True(Clipboard.ContainsImage())
+            Assert.Equal(folder, SettingData.ImageFolder)
+            Drop(r, txt)
+            Assert.Contains("from file", r.Text)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           Drop(r, png)
+                                           Drop(r, txt, png)
+                                           Drop(r, Path.Combine(folder, "c"))
+                                       End Sub)
+            Assert.Equal({"イメージのドロップはできませんでした！", "ドラッグ＆ドロップするファイルを１つにしてください。", "ファイル拡張子が見つかりません。"}, Messages)
+            r.Text = ""
+            AnsweringDialog(FileAnswer(txt), Sub() ed.menuInsertFileLink.PerformClick())
+            Assert.Equal("note.txt：" & New Uri(txt).AbsoluteUri, r.Text.TrimEnd())
+            Assert.Equal(folder, SettingData.FileLinkFolder)
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub FontOfSelectionAndOfAll()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|abcdef"))
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            r.Select(1, 0)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() ed.tsbtnSelectionFont.PerformClick())
+            Assert.Equal({"文字列が選択されてません！"}, Messages)
+            r.Select(0, 3)
+            AnsweringDialog(AddressOf FontAnswer, Sub() ed.menutSelectionFont.PerformClick())
+            r.Select(1, 1)
+            Assert.Equal(14, r.SelectionFont.Size)
+            Assert.Equal(Color.Green.ToArgb(), r.SelectionColor.ToArgb())
+            r.Select(4, 1)
+            Assert.NotEqual(14, r.SelectionFont.Size)
+            Messages.Clear()
+            Answering(DialogResult.Cancel, Sub() ed.menuFontAll.PerformClick())
+            Assert.Equal(1, Messages.Count)
+            Assert.NotEqual(14, r.Font.Size)
+            AnsweringDialog(AddressOf FontAnswer, Sub() Answering(DialogResult.OK, Sub() ed.menuFontAll.PerformClick()))
+            Assert.Equal(14, r.Font.Size)
             ed.Close()
         Finally
             CloseMain()
