@@ -128,7 +128,7 @@ Public Class frmSearchMemo
             Next
 
         Next
-        AllTags = Mid(AllTags, 1, AllTags.Length - 1)
+        AllTags = RTrim(AllTags)
         arrList = Split(AllTags, " ")
         ' After sorting, equal tags are adjacent. The inner loop blanks the repeats of arrList(i)
         ' and moves i to the last of them, so the outer Next lands on the next different tag:

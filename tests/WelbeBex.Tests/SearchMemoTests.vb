@@ -178,6 +178,18 @@ Public Class SearchMemoTests
     End Sub
 
     <Fact>
+    Public Sub OpensAndSearchesWithoutAnyMemo()
+        Dim main As frmMain = StartMain(NewDataFolder("空"))
+        Try
+            Dim f As frmSearchMemo = OpenSearch(main)
+            Search(f, "会議", "")
+            Assert.Equal("検索結果：0 件", f.tslblMess.Text)
+        Finally
+            Finish()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub HarmlessMistakesAreAnswered()
         Dim main As frmMain = StartMain(Folder())
         Try
@@ -316,6 +328,22 @@ Public Class SearchMemoTests
                                                  d.btnClose.PerformClick()
                                              End Sub, Sub() f.btnSaveLoadCond.PerformClick())
             Assert.False(File.Exists(Path.Combine(dir, "会議検索.sea")))
+
+            ' Another condition folder, chosen in the folder dialog, is listed and kept.
+            Dim other As String = Directory.CreateDirectory(Path.Combine(dir, "conds")).FullName
+            File.WriteAllText(Path.Combine(other, "別の条件.sea"), "Title=x")
+            Dim shown As String = ""
+            Answering(Of frmLoadSaveSetting)(Sub(d)
+                                                 Answering(Of Form)(Sub(fb)
+                                                                        If fb.GetType().Name <> "DialogForm" Then Return
+                                                                        d.FolderBrowserDialog1.SelectedPath = other
+                                                                        fb.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                                                    End Sub, Sub() d.btnSetFolder.PerformClick())
+                                                 shown = d.lblFolder.Text & "|" & String.Join(",", d.lvSetName.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                                 d.btnClose.PerformClick()
+                                             End Sub, Sub() f.btnSaveLoadCond.PerformClick())
+            Assert.Equal(other & "|別の条件", shown)
+            Assert.Equal(other, SettingData.MemoSearchCondFolder)
         Finally
             Finish()
         End Try
