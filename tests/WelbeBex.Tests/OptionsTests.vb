@@ -86,6 +86,7 @@ Public Class OptionsTests
             Assert.Equal(Color.Lime.ToArgb, bmp.GetPixel(r.X + 3, r.Y + 3).ToArgb)
 
             ' A new memo gets the background colour, no folding and the auto template.
+            mainClosing = False ' an earlier close in this process left it set, which closes memo windows
             main.menuAddMemo.PerformClick()
             Pump(300)
             Dim memo As frmNewMemo = Application.OpenForms.OfType(Of frmNewMemo).Single()
@@ -107,17 +108,26 @@ Public Class OptionsTests
         Dim main As frmMain = StartMain(folder)
         Try
             SettingData.MemoOptTemplate2 = "二行$$目"
-            main.Close()
+            SettingData.OpenLastMemo = True
+            mainClosing = False ' a new process; an earlier close in this one left it set
+            main.listViews(0).Items(0).Selected = True
+            main.menuOpenMemo.PerformClick()
+            Pump(300)
+            main.Close() ' the open memo closes with it and is kept as the last memo
             Pump(100)
             Assert.DoesNotContain("SettingDt", File.ReadAllText(DatFile))
 
             SettingData = New SettingDt
+            mainClosing = False
             main = WelbeBex.My.MyProject.Forms.frmMain
             main.Show()
-            Pump(300)
+            Pump(500)
             Assert.Equal(folder, SettingData.DataFolder)
             Assert.Equal("二行$$目", SettingData.MemoOptTemplate2)
             Assert.Equal("会議", main.listViews(0).Items(0).Text)
+            Dim memo As frmNewMemo = Application.OpenForms.OfType(Of frmNewMemo).Single()
+            Assert.Equal("会議", memo.Controls.Find("tboxTitle", True)(0).Text)
+            memo.Close()
             main.Close()
             Pump(100)
 
