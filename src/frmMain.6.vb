@@ -61,7 +61,7 @@ Partial Public Class frmMain
                 File.Copy(openFileName, SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt")
             Else
                 rtboxMain.LoadFile(openFileName, RichTextBoxStreamType.PlainText)
-                rtboxMain.SaveFile(SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt")
+                rtboxMain.SaveFile(SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt", RichTextBoxStreamType.RichText)
             End If
 
             ' Encoding.UTF8 writes a byte-order mark. Tags start empty.
@@ -356,7 +356,7 @@ Partial Public Class frmMain
                 sw.Close()
             Else
                 ' Any other extension is saved in rich-text format.
-                rtboxMain.SaveFile(saveFileName)
+                rtboxMain.SaveFile(saveFileName, RichTextBoxStreamType.RichText)
             End If
         End If
         saveMemoDlg.Dispose()
@@ -367,7 +367,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub menuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuPrintPreview.Click
+        ' Mono's preview leaves its preview controller on the document, and a later print would reach no printer.
+        Dim controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = controller
     End Sub
 
     Private Sub menuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuPrint.Click
