@@ -61,7 +61,7 @@ Partial Public Class frmMain
                 File.Copy(openFileName, SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt")
             Else
                 rtboxMain.LoadFile(openFileName, RichTextBoxStreamType.PlainText)
-                rtboxMain.SaveFile(SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt", RichTextBoxStreamType.RichText)
+                SaveRichText(rtboxMain, SettingData.DataFolder & "\" & item.SubItems(5).Text & ".dmt")
             End If
 
             ' Encoding.UTF8 writes a byte-order mark. Tags start empty.
@@ -356,7 +356,7 @@ Partial Public Class frmMain
                 sw.Close()
             Else
                 ' Any other extension is saved in rich-text format.
-                rtboxMain.SaveFile(saveFileName, RichTextBoxStreamType.RichText)
+                SaveRichText(rtboxMain, saveFileName)
             End If
         End If
         saveMemoDlg.Dispose()

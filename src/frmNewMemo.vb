@@ -104,7 +104,7 @@ Public Class frmNewMemo
             ' The new memo is written to disk at once, so the file already exists when FormClosing
             ' reads its FileInfo. memoNewingNum is decremented again there for new memos only.
             SaveDat(FileName, Title, Tags, EditPos, Me.Width, Me.Height)
-            Me.rtboxContents.SaveFile(FileName, RichTextBoxStreamType.RichText)
+            SaveRichText(Me.rtboxContents, FileName)
             memoNewingNum += 1
         Else
             'メモの編集
@@ -257,7 +257,7 @@ Public Class frmNewMemo
             ' changes.
             SaveDat(Me.FileName, Me.Title, Me.Tags, Me.EditPos, Me.Width, Me.Height)
             If rtboxContents.Modified = True Then
-                Me.rtboxContents.SaveFile(FileName, RichTextBoxStreamType.RichText)
+                SaveRichText(Me.rtboxContents, FileName)
             End If
             Dim fi As New IO.FileInfo(FileName)
             Me.fileSize = size_disp(fi.Length)
