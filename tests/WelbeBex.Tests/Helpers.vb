@@ -20,7 +20,7 @@ Public Module Helpers
                 n += 1
                 Dim name As String = Path.Combine(categ, "2026121500000" & n)
                 Dim rtb As New RichTextBox With {.Text = If(parts.Length > 1, parts(1), "")}
-                rtb.SaveFile(name & ".dmt")
+                SaveRichText(rtb, name & ".dmt")
                 File.WriteAllLines(name & ".set", {"Title=" & parts(0).Split("\"c)(1), "Tags="}, Text.Encoding.UTF8)
             End If
         Next
@@ -30,6 +30,7 @@ Public Module Helpers
     ''' <summary>Writes the settings that point at folder, then makes, shows and loads frmMain.</summary>
     Public Function StartMain(ByVal folder As String) As frmMain
         SettingData = New SettingDt With {.DataFolder = folder}
+        mainClosing = False ' as in a new process: an earlier test's main window set it on closing
         WriteSettings()
         Dim main As frmMain = WelbeBex.My.MyProject.Forms.frmMain
         main.Show()
