@@ -101,6 +101,7 @@ Public Class frmReplace
                 Exit Sub
             End If
             iFound = rtboxContents.Find(comboxSearch.Text, iStart, -1, searchOption)
+            If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
             If iFound < 0 Then
                 lblMess.Text = "現在位置より下には、見つかりません。"
             End If
@@ -121,6 +122,7 @@ Public Class frmReplace
             ' The flag &H10 is RichTextBoxFinds.Reverse, so Find returns the last match that lies
             ' between 0 and the caret.
             iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+            If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
             If iFound = -1 Then
                 lblMess.Text = "現在位置より上には、見つかりません。"
@@ -151,6 +153,7 @@ Public Class frmReplace
             ' by an earlier search is the one replaced.
             iStart = rtboxContents.SelectionStart
             iFound = rtboxContents.Find(comboxSearch.Text, iStart, -1, searchOption)
+            If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
             If iFound < 0 Then
                 lblMess.Text = "これ以上、下には見つかりません。"
             Else
@@ -165,6 +168,7 @@ Public Class frmReplace
                 lblMess.Text = "これ以上、上には見つかりません。"
             Else
                 iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
                 If iFound = -1 Then
                     lblMess.Text = "これ以上、上には見つかりません。"
@@ -175,7 +179,7 @@ Public Class frmReplace
             End If
         End If
         ' This also runs when nothing was replaced.
-        frmNewMemo.UnReDo_Enable()
+        CType(rtboxContents.FindForm(), frmNewMemo).UnReDo_Enable() ' the editor that opened this window, not the default instance
     End Sub
 
     Private Sub btnReplaceAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnReplaceAll.Click
@@ -199,6 +203,7 @@ Public Class frmReplace
             If SearchDown Then
                 iStart = rtboxContents.SelectionStart
                 iFound = rtboxContents.Find(comboxSearch.Text, iStart, -1, searchOption)
+                If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
                 If iFound < 0 Then
                     lblMess.Text = "これ以上、下には見つかりません。"
                     Exit Do
@@ -213,6 +218,7 @@ Public Class frmReplace
                     Exit Do
                 End If
                 iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
                 If iFound = -1 Then
                     lblMess.Text = "これ以上、上には見つかりません。"
                     Exit Do
@@ -224,7 +230,7 @@ Public Class frmReplace
                 rtboxContents.SelectionStart = iFound
             End If
         Loop
-        frmNewMemo.UnReDo_Enable()
+        CType(rtboxContents.FindForm(), frmNewMemo).UnReDo_Enable() ' the editor that opened this window, not the default instance
     End Sub
 
 End Class

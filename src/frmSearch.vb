@@ -104,6 +104,7 @@ Public Class frmSearch
             Else
                 iFound = rtboxContents.Find(comboxFindText.Text, iStart, -1, iSearchOptions)
             End If
+            If iFound >= 0 Then rtboxContents.Select(iFound, If(SettingData.Sel_search2, comboxFindText2, comboxFindText).Text.Length) ' Mono's Find does not select
             If iFound < 0 Then
                 lblMess.Text = "現在位置より下には、見つかりません。"
             End If
@@ -123,6 +124,7 @@ Public Class frmSearch
             Else
                 iFound = rtboxContents.Find(comboxFindText.Text, 0, iStart, iSearchOptions + 16)
             End If
+            If iFound >= 0 Then rtboxContents.Select(iFound, If(SettingData.Sel_search2, comboxFindText2, comboxFindText).Text.Length) ' Mono's Find does not select
             If iFound = -1 Then
                 lblMess.Text = "現在位置より上には、見つかりません。"
                 Exit Sub

@@ -270,4 +270,110 @@ Public Class EditorTests
             CloseMain()
         End Try
     End Sub
+    <Fact>
+    Public Sub SearchInTheMemo()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|Foo foo food foo"))
+        Try
+            SettingData.recentFindTexts = "old"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            ed.tsbtnSearch.PerformClick()
+            Dim s As frmSearch = Application.OpenForms.OfType(Of frmSearch)().Single()
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           ed.menuSearch.PerformClick()
+                                           s.btnSearchDown.PerformClick()
+                                       End Sub)
+            Assert.Equal({"検索ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""検索ウィンドウ""を閉じてください！", "検索文字が入力されてません！"}, Messages)
+            Assert.Equal(1, Application.OpenForms.OfType(Of frmSearch)().Count())
+            Assert.Equal({"old"}, s.comboxFindText.Items.Cast(Of String))
+            s.comboxFindText.Text = "foo"
+            s.cboxMatchCase.Checked = True
+            s.cboxWholeWord.Checked = True
+            r.Select(0, 0)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(13, r.SelectionStart)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal("現在位置より下には、見つかりません。", s.lblMess.Text)
+            s.btnSearchUp.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            s.cboxMatchCase.Checked = False
+            s.btnSearchUp.PerformClick()
+            Assert.Equal(0, r.SelectionStart)
+            s.btnSearchUp.PerformClick()
+            Assert.Equal("現在位置より上には、見つかりません。", s.lblMess.Text)
+            s.btnClose.PerformClick()
+            Assert.Equal("foo,old", SettingData.recentFindTexts)
+            ed.menuSearch.PerformClick()
+            Pump(100)
+            Assert.Equal({"foo", "old"}, Application.OpenForms.OfType(Of frmSearch)().Single().comboxFindText.Items.Cast(Of String))
+            Application.OpenForms.OfType(Of frmSearch)().Single().Close()
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceInTheMemo()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|Foo foo food foo"))
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            ed.menuReplace.PerformClick()
+            Dim f As frmReplace = Application.OpenForms.OfType(Of frmReplace)().Single()
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           ed.tsbtnReplace.PerformClick()
+                                           f.btnReplace.PerformClick()
+                                       End Sub)
+            Assert.Equal({"置換ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""置換ウィンドウ""を閉じてください！", "検索文字が入力されてません！"}, Messages)
+            f.comboxSearch.Text = "foo"
+            f.comboxReplace.Text = "bar"
+            f.cboxMatchCase.Checked = True
+            r.Select(0, 0)
+            f.btnSearchDown.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            f.btnReplace.PerformClick()
+            Assert.Equal("Foo bar food foo", r.Text.TrimEnd())
+            Assert.True(ed.tsbtnUndo.Enabled)
+            f.cboxWholeWord.Checked = True
+            f.btnReplaceAll.PerformClick()
+            Assert.Equal("Foo bar food bar", r.Text.TrimEnd())
+            f.cboxMatchCase.Checked = False
+            f.btnSearchUp.PerformClick()
+            Assert.Equal("Foo", r.SelectedText)
+            f.Close()
+            Assert.Contains("foo", Split(SettingData.recentSearches, "|"))
+            Assert.Contains("bar", Split(SettingData.recentReplaces, "|"))
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SearchInTheMainPane()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one two two"))
+        Try
+            main.listViews(0).Items(0).Selected = True
+            Pump(100)
+            main.menuSearch.PerformClick()
+            Dim s As frmSearch = Application.OpenForms.OfType(Of frmSearch)().Single()
+            s.comboxFindText.Text = "two"
+            main.rtboxMain.Select(0, 0)
+            s.btnSearchDown.PerformClick()
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(8, main.rtboxMain.SelectionStart)
+            Assert.Equal("two", main.rtboxMain.SelectedText)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() main.tsbtnSearch.PerformClick())
+            Assert.Single(Messages)
+            s.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
 End Class
