@@ -376,4 +376,29 @@ Public Class EditorTests
             CloseMain()
         End Try
     End Sub
+    <Fact>
+    Public Sub TopMostAndClosingWithTheMainWindow()
+        Dim folder As String = NewDataFolder("c\m|one", "c\n|two")
+        Dim main As frmMain = StartMain(folder)
+        Dim editors As frmNewMemo()
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            ed.tsbtnTopMost.PerformClick()
+            Assert.True(ed.TopMost AndAlso ed.menuTopMost.Checked AndAlso ed.tsbtnTopMost.Checked)
+            ed.menuTopMost.PerformClick()
+            Assert.False(ed.TopMost OrElse ed.menuTopMost.Checked OrElse ed.tsbtnTopMost.Checked)
+            OpenMemo(main, "n")
+            main.menuAddMemo.PerformClick()
+            Pump(200)
+            editors = Application.OpenForms.OfType(Of frmNewMemo)().ToArray()
+            Assert.Equal(3, editors.Length)
+            Rtb(editors(2)).Text = "new text"
+        Finally
+            CloseMain()
+        End Try
+        Assert.Empty(Application.OpenForms.OfType(Of frmNewMemo)())
+        Assert.True(editors.All(Function(f) f.done))
+        Dim sets As String() = Directory.GetFiles(Path.Combine(folder, "c"), "*.set").Select(Function(f) File.ReadAllLines(f)(0)).ToArray()
+        Assert.Contains("Title=新規タイトル", sets)
+    End Sub
 End Class
