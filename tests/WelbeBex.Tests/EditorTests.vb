@@ -401,4 +401,116 @@ Public Class EditorTests
         Dim sets As String() = Directory.GetFiles(Path.Combine(folder, "c"), "*.set").Select(Function(f) File.ReadAllLines(f)(0)).ToArray()
         Assert.Contains("Title=新規タイトル", sets)
     End Sub
+    <Fact>
+    Public Sub TagsDialogLevel2()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one"))
+        Try
+            SettingData.License.Level = 2
+            AllTags = "red blue"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Assert.True(ed.comboxTags.Enabled AndAlso ed.tsbtnEditTags.Enabled)
+            Assert.Equal({"red", "blue"}, ed.comboxTags.Items.Cast(Of String))
+            Answering(Of frmEditTag)(Sub(f)
+                                         f.comboxTags.SelectedIndex = 1
+                                         f.tboxTags.Text &= "  green"
+                                         f.btnOK.PerformClick()
+                                     End Sub, Sub() ed.menuEditTags.PerformClick())
+            Assert.Equal("blue green", ed.comboxTags.Text)
+            Assert.Equal("red blue green", AllTags)
+            Answering(Of frmEditTag)(Sub(f)
+                                         f.tboxTags.Text = "red"
+                                         f.btnCancel.PerformClick()
+                                     End Sub, Sub() ed.tsbtnEditTags.PerformClick())
+            Answering(Of frmEditTag)(Sub(f)
+                                         Assert.Equal("blue green", f.tboxTags.Text)
+                                         f.tboxTags.Text = "green"
+                                         f.btnOK.PerformClick()
+                                     End Sub, Sub() ed.tsbtnEditTags.PerformClick())
+            ed.Close()
+            Pump(100)
+            Assert.Equal("Tags=green", SetLines(ed)(1))
+            Assert.Equal("c:green", main.listViews(0).Items(0).SubItems(1).Text)
+        Finally
+            SettingData.License.Level = 0
+            AllTags = ""
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentsLevel2()
+        Dim folder As String = NewDataFolder("c\m|one")
+        Dim files As String() = {"a.txt", "b.txt", "c.txt"}.Select(Function(n) Path.Combine(folder, n)).ToArray()
+        For Each f As String In files
+            File.WriteAllText(f, Path.GetFileName(f))
+        Next
+        Dim main As frmMain = StartMain(folder)
+        Try
+            SettingData.License.Level = 2
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim zip As String = Path.ChangeExtension(ed.FileName, ".zip")
+            Dim listed = Function() ed.lvAttachFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+            Assert.False(ed.lvAttachFiles.Visible)
+            AnsweringDialog(FileAnswer(files(0)), Sub() ed.menuAttachFiles.PerformClick())
+            Drop(ed.StatusStrip1, files(1))
+            Drop(ed.lvAttachFiles, files(2))
+            Assert.Equal({"a.txt", "b.txt", "c.txt"}, listed())
+            Assert.Equal({"a.txt", "b.txt", "c.txt"}, listcompZip(zip))
+            Assert.Equal(folder, SettingData.AddFileFolder)
+            Messages.Clear()
+            Answering(DialogResult.Yes, Sub() Drop(ed.StatusStrip1, files(0)))
+            Assert.Equal({"a.txt は既に登録されています。" & vbCrLf & "上書きしますか？" & vbCrLf & vbCrLf & "上書き：はい" & vbCrLf & "スキップ：いいえ"}, Messages)
+            Assert.Equal(3, listcompZip(zip).Length)
+
+            ed.lvAttachFiles.Items(0).Selected = True
+            Dim saved As String = Path.Combine(folder, "saved.txt")
+            AnsweringDialog(FileAnswer(saved), Sub() ed.menuSaveAttachedFile.PerformClick())
+            Assert.Equal("a.txt", File.ReadAllText(saved))
+            ' Opening extracts the file, then Process.Start of a document throws under this Mono.
+            File.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt"))
+            Assert.ThrowsAny(Of Exception)(Sub() ed.menuOpenAttachedFile.PerformClick())
+            Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt")))
+
+            main.listViews(0).SelectedItems.Clear()
+            main.listViews(0).Items(0).Selected = True
+            Pump(100)
+            Assert.True(main.lvAttachFiles.Visible)
+            Assert.Equal(3, main.lvAttachFiles.Items.Count)
+
+            Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
+            Assert.Equal({"b.txt", "c.txt"}, listed())
+            Assert.Equal({"b.txt", "c.txt"}, listcompZip(zip))
+            ed.lvAttachFiles.Items(0).Selected = True
+            ed.lvAttachFiles.Items(1).Selected = True
+            Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
+            Assert.False(File.Exists(zip))
+            Assert.False(ed.lvAttachFiles.Visible)
+            ed.Close()
+        Finally
+            SettingData.License.Level = 0
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AppendAnotherMemoLevel2()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one", "c\n|two"))
+        Try
+            SettingData.License.Level = 2
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Messages.Clear()
+            Answering(Of frmAppendMemo)(Sub(f)
+                                            Assert.Equal("c", f.comboxCateg.Text)
+                                            Answering(DialogResult.OK, Sub() f.btnOK.PerformClick())
+                                            f.lvMemos.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "n").Selected = True
+                                            f.btnOK.PerformClick()
+                                        End Sub, Sub() ed.menuApendMemo.PerformClick())
+            Assert.Equal({"連結するメモを選択してください！"}, Messages)
+            Assert.Matches("^one\n\n+two\n*$", Rtb(ed).Text.Replace(vbCr, ""))
+            ed.Close()
+        Finally
+            SettingData.License.Level = 0
+            CloseMain()
+        End Try
+    End Sub
 End Class
