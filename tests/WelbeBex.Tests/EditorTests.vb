@@ -1,5 +1,9 @@
 ''' <summary>The memo editor (frmNewMemo) and its commands, opened from the main window as a user opens it.</summary>
 Public Class EditorTests
+    Public Sub New()
+        mainClosing = False ' a global left True by any earlier test's closed main window; editors close themselves while it is
+    End Sub
+
     Private Shared Function OpenMemo(ByVal main As frmMain, ByVal title As String) As frmNewMemo
         main.listViews(0).SelectedItems.Clear()
         main.listViews(0).Items.Cast(Of ListViewItem).First(Function(i) i.Text = title).Selected = True
@@ -267,6 +271,249 @@ Public Class EditorTests
             Assert.Equal(14, r.Font.Size)
             ed.Close()
         Finally
+            CloseMain()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub SearchInTheMemo()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|Foo foo food foo"))
+        Try
+            SettingData.recentFindTexts = "old"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            ed.tsbtnSearch.PerformClick()
+            Dim s As frmSearch = Application.OpenForms.OfType(Of frmSearch)().Single()
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           ed.menuSearch.PerformClick()
+                                           s.btnSearchDown.PerformClick()
+                                       End Sub)
+            Assert.Equal({"検索ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""検索ウィンドウ""を閉じてください！", "検索文字が入力されてません！"}, Messages)
+            Assert.Equal(1, Application.OpenForms.OfType(Of frmSearch)().Count())
+            Assert.Equal({"old"}, s.comboxFindText.Items.Cast(Of String))
+            s.comboxFindText.Text = "foo"
+            s.cboxMatchCase.Checked = True
+            s.cboxWholeWord.Checked = True
+            r.Select(0, 0)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(13, r.SelectionStart)
+            s.btnSearchDown.PerformClick()
+            Assert.Equal("現在位置より下には、見つかりません。", s.lblMess.Text)
+            s.btnSearchUp.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            s.cboxMatchCase.Checked = False
+            s.btnSearchUp.PerformClick()
+            Assert.Equal(0, r.SelectionStart)
+            s.btnSearchUp.PerformClick()
+            Assert.Equal("現在位置より上には、見つかりません。", s.lblMess.Text)
+            s.btnClose.PerformClick()
+            Assert.Equal("foo,old", SettingData.recentFindTexts)
+            ed.menuSearch.PerformClick()
+            Pump(100)
+            Assert.Equal({"foo", "old"}, Application.OpenForms.OfType(Of frmSearch)().Single().comboxFindText.Items.Cast(Of String))
+            Application.OpenForms.OfType(Of frmSearch)().Single().Close()
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceInTheMemo()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|Foo foo food foo"))
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim r As RichTextBox = Rtb(ed)
+            ed.menuReplace.PerformClick()
+            Dim f As frmReplace = Application.OpenForms.OfType(Of frmReplace)().Single()
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub()
+                                           ed.tsbtnReplace.PerformClick()
+                                           f.btnReplace.PerformClick()
+                                       End Sub)
+            Assert.Equal({"置換ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""置換ウィンドウ""を閉じてください！", "検索文字が入力されてません！"}, Messages)
+            f.comboxSearch.Text = "foo"
+            f.comboxReplace.Text = "bar"
+            f.cboxMatchCase.Checked = True
+            r.Select(0, 0)
+            f.btnSearchDown.PerformClick()
+            Assert.Equal(4, r.SelectionStart)
+            f.btnReplace.PerformClick()
+            Assert.Equal("Foo bar food foo", r.Text.TrimEnd())
+            Assert.True(ed.tsbtnUndo.Enabled)
+            f.cboxWholeWord.Checked = True
+            f.btnReplaceAll.PerformClick()
+            Assert.Equal("Foo bar food bar", r.Text.TrimEnd())
+            f.cboxMatchCase.Checked = False
+            f.btnSearchUp.PerformClick()
+            Assert.Equal("Foo", r.SelectedText)
+            f.Close()
+            Assert.Contains("foo", Split(SettingData.recentSearches, "|"))
+            Assert.Contains("bar", Split(SettingData.recentReplaces, "|"))
+            ed.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SearchInTheMainPane()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one two two"))
+        Try
+            main.listViews(0).Items(0).Selected = True
+            Pump(100)
+            main.menuSearch.PerformClick()
+            Dim s As frmSearch = Application.OpenForms.OfType(Of frmSearch)().Single()
+            s.comboxFindText.Text = "two"
+            main.rtboxMain.Select(0, 0)
+            s.btnSearchDown.PerformClick()
+            s.btnSearchDown.PerformClick()
+            Assert.Equal(8, main.rtboxMain.SelectionStart)
+            Assert.Equal("two", main.rtboxMain.SelectedText)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() main.tsbtnSearch.PerformClick())
+            Assert.Single(Messages)
+            s.Close()
+        Finally
+            CloseMain()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub TopMostAndClosingWithTheMainWindow()
+        Dim folder As String = NewDataFolder("c\m|one", "c\n|two")
+        Dim main As frmMain = StartMain(folder)
+        Dim editors As frmNewMemo()
+        Try
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            ed.tsbtnTopMost.PerformClick()
+            Assert.True(ed.TopMost AndAlso ed.menuTopMost.Checked AndAlso ed.tsbtnTopMost.Checked)
+            ed.menuTopMost.PerformClick()
+            Assert.False(ed.TopMost OrElse ed.menuTopMost.Checked OrElse ed.tsbtnTopMost.Checked)
+            OpenMemo(main, "n")
+            main.menuAddMemo.PerformClick()
+            Pump(200)
+            editors = Application.OpenForms.OfType(Of frmNewMemo)().ToArray()
+            Assert.Equal(3, editors.Length)
+            Rtb(editors(2)).Text = "new text"
+        Finally
+            CloseMain()
+        End Try
+        Assert.Empty(Application.OpenForms.OfType(Of frmNewMemo)())
+        Assert.True(editors.All(Function(f) f.done))
+        Dim sets As String() = Directory.GetFiles(Path.Combine(folder, "c"), "*.set").Select(Function(f) File.ReadAllLines(f)(0)).ToArray()
+        Assert.Contains("Title=新規タイトル", sets)
+    End Sub
+    <Fact>
+    Public Sub TagsDialogLevel2()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one"))
+        Try
+            SettingData.License.Level = 2
+            AllTags = "red blue"
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Assert.True(ed.comboxTags.Enabled AndAlso ed.tsbtnEditTags.Enabled)
+            Assert.Equal({"red", "blue"}, ed.comboxTags.Items.Cast(Of String))
+            Answering(Of frmEditTag)(Sub(f)
+                                         f.comboxTags.SelectedIndex = 1
+                                         f.tboxTags.Text &= "  green"
+                                         f.btnOK.PerformClick()
+                                     End Sub, Sub() ed.menuEditTags.PerformClick())
+            Assert.Equal("blue green", ed.comboxTags.Text)
+            Assert.Equal("red blue green", AllTags)
+            Answering(Of frmEditTag)(Sub(f)
+                                         f.tboxTags.Text = "red"
+                                         f.btnCancel.PerformClick()
+                                     End Sub, Sub() ed.tsbtnEditTags.PerformClick())
+            Answering(Of frmEditTag)(Sub(f)
+                                         Assert.Equal("blue green", f.tboxTags.Text)
+                                         f.tboxTags.Text = "green"
+                                         f.btnOK.PerformClick()
+                                     End Sub, Sub() ed.tsbtnEditTags.PerformClick())
+            ed.Close()
+            Pump(100)
+            Assert.Equal("Tags=green", SetLines(ed)(1))
+            Assert.Equal("c:green", main.listViews(0).Items(0).SubItems(1).Text)
+        Finally
+            SettingData.License.Level = 0
+            AllTags = ""
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentsLevel2()
+        Dim folder As String = NewDataFolder("c\m|one")
+        Dim files As String() = {"a.txt", "b.txt", "c.txt"}.Select(Function(n) Path.Combine(folder, n)).ToArray()
+        For Each f As String In files
+            File.WriteAllText(f, Path.GetFileName(f))
+        Next
+        Dim main As frmMain = StartMain(folder)
+        Try
+            SettingData.License.Level = 2
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Dim zip As String = Path.ChangeExtension(ed.FileName, ".zip")
+            Dim listed = Function() ed.lvAttachFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+            Assert.False(ed.lvAttachFiles.Visible)
+            AnsweringDialog(FileAnswer(files(0)), Sub() ed.menuAttachFiles.PerformClick())
+            Drop(ed.StatusStrip1, files(1))
+            Drop(ed.lvAttachFiles, files(2))
+            Assert.Equal({"a.txt", "b.txt", "c.txt"}, listed())
+            Assert.Equal({"a.txt", "b.txt", "c.txt"}, listcompZip(zip))
+            Assert.Equal(folder, SettingData.AddFileFolder)
+            Messages.Clear()
+            Answering(DialogResult.Yes, Sub() Drop(ed.StatusStrip1, files(0)))
+            Assert.Equal({"a.txt は既に登録されています。" & vbCrLf & "上書きしますか？" & vbCrLf & vbCrLf & "上書き：はい" & vbCrLf & "スキップ：いいえ"}, Messages)
+            Assert.Equal(3, listcompZip(zip).Length)
+
+            ed.lvAttachFiles.Items(0).Selected = True
+            Dim saved As String = Path.Combine(folder, "saved.txt")
+            AnsweringDialog(FileAnswer(saved), Sub() ed.menuSaveAttachedFile.PerformClick())
+            Assert.Equal("a.txt", File.ReadAllText(saved))
+            ' Opening extracts the file, then Process.Start of a document throws under this Mono.
+            File.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt"))
+            Assert.ThrowsAny(Of Exception)(Sub() ed.menuOpenAttachedFile.PerformClick())
+            Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt")))
+
+            main.listViews(0).SelectedItems.Clear()
+            main.listViews(0).Items(0).Selected = True
+            Pump(100)
+            Assert.True(main.lvAttachFiles.Visible)
+            Assert.Equal(3, main.lvAttachFiles.Items.Count)
+
+            Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
+            Assert.Equal({"b.txt", "c.txt"}, listed())
+            Assert.Equal({"b.txt", "c.txt"}, listcompZip(zip))
+            ed.lvAttachFiles.Items(0).Selected = True
+            ed.lvAttachFiles.Items(1).Selected = True
+            Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
+            Assert.False(File.Exists(zip))
+            Assert.False(ed.lvAttachFiles.Visible)
+            ed.Close()
+        Finally
+            SettingData.License.Level = 0
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AppendAnotherMemoLevel2()
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|one", "c\n|two"))
+        Try
+            SettingData.License.Level = 2
+            Dim ed As frmNewMemo = OpenMemo(main, "m")
+            Messages.Clear()
+            Answering(Of frmAppendMemo)(Sub(f)
+                                            Assert.Equal("c", f.comboxCateg.Text)
+                                            Answering(DialogResult.OK, Sub() f.btnOK.PerformClick())
+                                            f.lvMemos.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "n").Selected = True
+                                            f.btnOK.PerformClick()
+                                        End Sub, Sub() ed.menuApendMemo.PerformClick())
+            Assert.Equal({"連結するメモを選択してください！"}, Messages)
+            Assert.Matches("^one\n\n+two\n*$", Rtb(ed).Text.Replace(vbCr, ""))
+            ed.Close()
+        Finally
+            SettingData.License.Level = 0
             CloseMain()
         End Try
     End Sub
