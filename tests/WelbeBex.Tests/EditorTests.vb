@@ -75,7 +75,7 @@ Public Class EditorTests
 
     <Fact>
     Public Sub EditAndSaveOnClose()
-        Dim main As frmMain = StartMain(NewDataFolder("仕事\会議|minutes", "仕事\予定|next"))
+        Dim main As frmMain = StartMain(NewDataFolder("仕事\会議|議事録です", "仕事\予定|next"))
         Try
             SettingData.MemoOptLastPos = True
             Dim ed As frmNewMemo = OpenMemo(main, "会議")
@@ -103,7 +103,7 @@ Public Class EditorTests
             Pump(100)
             Dim saved As New RichTextBox
             saved.LoadFile(ed.FileName)
-            Assert.Equal("min++utes", saved.Text.TrimEnd())
+            Assert.Equal("議事録++です", saved.Text.TrimEnd())
         Finally
             CloseMain()
         End Try
@@ -120,7 +120,8 @@ Public Class EditorTests
             r.Select(0, 5)
             ed.cmenuCopy.PerformClick()
             Assert.True(ed.menuPaste.Enabled AndAlso ed.cmenuPaste.Enabled AndAlso ed.tsbtnPaste.Enabled)
-            r.Select(11, 0)
+            ' Mid-line: Mono's own paste of RTF at the end of a line before an empty last line throws.
+            r.Select(6, 0)
             ed.tsbtnPaste.PerformClick()
             r.Select(0, 2)
             ed.menuCopy.PerformClick()
@@ -130,7 +131,7 @@ Public Class EditorTests
             ed.tsbtnCopy.PerformClick()
             r.Select(0, 0)
             ed.menuPaste.PerformClick()
-            Assert.Equal("hhehello worldhello", r.Text.TrimEnd())
+            Assert.Equal("hhehello helloworld", r.Text.TrimEnd())
             Clipboard.Clear()
             Messages.Clear()
             Answering(DialogResult.OK, Sub() ed.menuPaste.PerformClick())
