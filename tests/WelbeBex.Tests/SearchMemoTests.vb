@@ -92,7 +92,8 @@ Public Class SearchMemoTests
             f.comboxTitleSub.SelectedItem = "タイトル"
             f.comboxTargetCateg.SelectedItem = "趣味"
             Search(f, "", "予算")
-            Assert.Equal({"家計簿/趣味:お金/10/10", "会議室の本/趣味:本 重要/1/1", "料理/趣味:/1/1"}, Rows(f).Take(1).Concat(Rows(f).Skip(1).OrderBy(Function(s) s)).ToArray())
+            Assert.Equal("家計簿/趣味:お金/10/10", Rows(f)(0))
+            Assert.Equal(Sorted({"会議室の本/趣味:本 重要/1/1", "料理/趣味:/1/1"}), Sorted(Rows(f).Skip(1)))
             Assert.Equal("検索結果：3 件", f.tslblMess.Text)
         Finally
             Finish()
@@ -268,8 +269,11 @@ Public Class SearchMemoTests
             Assert.Contains("予定表/仕事:予定 重要案件/1/1/2020/06/01", Rows(f))
             f.comboxDateFrom.Text = ""
             f.comboxDateTo.Text = "20200101"
+            f.comboxDateTypeTo.SelectedItem = "作成日"
             f.btnSearch.PerformClick()
+            Assert.Equal("～作成日：20200101", f.lvResult.Columns(3).Text)
             Assert.Equal({"会議メモ/仕事:会議 重要/1/1/2019/06/01"}, Rows(f))
+            f.comboxDateTypeTo.SelectedItem = "更新日"
             f.comboxDateFrom.Text = "20190101"
             f.comboxDateTo.Text = "20201231"
             f.btnSearch.PerformClick()
