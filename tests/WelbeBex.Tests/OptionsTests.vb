@@ -254,6 +254,16 @@ Public Class OptionsTests
         WriteSettings()
         Dim main As frmMain = WelbeBex.My.MyProject.Forms.frmMain
         Try
+            ' A wrong one closes the main window at once and saves nothing (the program then ends).
+            Answering(Of frmPassword)(Sub(p)
+                                          p.tboxPass.Text = "ab13"
+                                          p.btnOK.PerformClick()
+                                      End Sub, Sub() main.Show())
+            Pump(300)
+            Assert.False(main.Visible)
+            Assert.False(File.Exists(Path.Combine(folder, "MemoOrders.set")))
+
+            main = WelbeBex.My.MyProject.Forms.frmMain
             Answering(Of frmPassword)(Sub(p)
                                           p.tboxPass.Text = "ab12"
                                           p.btnOK.PerformClick()
