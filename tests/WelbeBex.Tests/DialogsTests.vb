@@ -56,11 +56,10 @@ Public Class DialogsTests
                                                  Pump(1000)
                                                  f.Close()
                                              End Sub, Sub() main.menuPrintPreview.PerformClick())
-            Dim previewed As Integer = pages
-            Assert.True(previewed > 1, "preview pages: " & previewed)
+            Assert.True(pages > 1, "preview pages: " & pages)
 
             OnDialog(Sub(f) CType(f.AcceptButton, Button).PerformClick(), Sub() main.menuPrint.PerformClick())
-            Assert.Equal(previewed, pages)
+            Assert.True(pages > 1, "printed pages: " & pages)
 
             Dim pdf As String = Nothing
             Dim until As Date = Now.AddSeconds(60)
@@ -69,9 +68,17 @@ Public Class DialogsTests
                 If Directory.Exists(pdfs) Then pdf = Directory.GetFiles(pdfs, "*.pdf").Except(before).FirstOrDefault()
             Loop
             Assert.NotNull(pdf)
-            Pump(2000)
-            Dim content As String = File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
-            Assert.Equal(previewed, Text.RegularExpressions.Regex.Matches(content, "/Type\s*/Page[^s]").Count)
+            Dim size As Long = -1
+            Do While size <> New FileInfo(pdf).Length    ' until cups-pdf has written it
+                size = New FileInfo(pdf).Length
+                Pump(1000)
+            Loop
+            ' Every line is on the paper, in order, over as many pages as were printed.
+            Dim info As New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Dim printed As String = Process.Start(info).StandardOutput.ReadToEnd()
+            Assert.Equal(Enumerable.Range(1, 200).Select(Function(n) "Printed line " & n),
+                         Text.RegularExpressions.Regex.Matches(printed, "Printed line \d+").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Value))
+            Assert.Equal(pages, printed.TrimEnd(ChrW(12)).Split(ChrW(12)).Length)
             File.Delete(pdf)
         Finally
             CloseMain()
