@@ -367,8 +367,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub menuPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuPrintPreview.Click
-        ' Mono's preview leaves its preview controller on the document, and a later print would reach no printer.
+        ' Mono's preview leaves its preview controller on the document, and a later print would reach no printer;
+        ' it also lays out the pages again while closing, so the next preview would show that old memo.
         Dim controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
+        PrintPreviewDialog1.PrintPreviewControl.InvalidatePreview()
         PrintPreviewDialog1.ShowDialog()
         PrintDocument1.PrintController = controller
     End Sub

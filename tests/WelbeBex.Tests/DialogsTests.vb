@@ -6,15 +6,21 @@ Public Class DialogsTests
     ' 議事録 / line 2, as RTF that Mono's RichTextBox reads (it reads \uN, and writes no Japanese RTF).
     Private Const JapaneseRtf As String = "{\rtf1\ansi\uc1 \u35696?\u20107?\u37682?\par line 2}"
 
-    ''' <summary>Starts on a category 仕事 with one memo whose .dmt is rtf, and shows that memo.</summary>
-    Private Shared Function StartShowing(ByVal rtf As String) As frmMain
-        Dim folder As String = NewDataFolder("仕事\会議|")
-        File.WriteAllText(Directory.GetFiles(Path.Combine(folder, "仕事"), "*.dmt")(0), rtf)
+    ''' <summary>Starts on a category 仕事 with memos m1, m2... whose .dmt are rtfs, and shows m1.</summary>
+    Private Shared Function StartShowing(ByVal ParamArray rtfs() As String) As frmMain
+        Dim folder As String = NewDataFolder(rtfs.Select(Function(r, i) "仕事\m" & (i + 1) & "|").ToArray())
+        For i As Integer = 0 To rtfs.Length - 1
+            File.WriteAllText(Path.Combine(folder, "仕事", "2026121500000" & (i + 1) & ".dmt"), rtfs(i))
+        Next
         Dim main As frmMain = StartMain(folder)
-        main.listViews(0).Items(0).Selected = True
-        Pump(200)
+        Show(main, "m1")
         Return main
     End Function
+
+    Private Shared Sub Show(ByVal main As frmMain, ByVal title As String)
+        main.listViews(0).Items.Cast(Of ListViewItem).First(Function(item) item.Text = title).Selected = True
+        Pump(200)
+    End Sub
 
     ''' <summary>Answers the Mono common dialog (page setup, print, file) that action shows.</summary>
     Private Shared Sub OnDialog(ByVal answer As Action(Of Form), ByVal action As Action)
@@ -38,7 +44,7 @@ Public Class DialogsTests
     <Fact>
     Public Sub PageSetupPreviewAndPrintPageTheShownMemoToPdf()
         Dim lines As String = String.Join("\par ", Enumerable.Range(1, 200).Select(Function(n) "Printed line " & n))
-        Dim main As frmMain = StartShowing("{\rtf1\ansi " & lines & "}")
+        Dim main As frmMain = StartShowing("{\rtf1\ansi " & lines & "}", "{\rtf1\ansi one line}")
         Dim pdfs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before As String() = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
         Try
@@ -52,11 +58,17 @@ Public Class DialogsTests
             Dim pages As Integer
             AddHandler main.PrintDocument1.BeginPrint, Sub(s, e) pages = 0    ' the preview may lay out more than once
             AddHandler main.PrintDocument1.PrintPage, Sub(s, e) pages += 1
-            Answering(Of PrintPreviewDialog)(Sub(f)
-                                                 Pump(1000)
-                                                 f.Close()
-                                             End Sub, Sub() main.menuPrintPreview.PerformClick())
-            Assert.True(pages > 1, "preview pages: " & pages)
+            Dim shown As New List(Of Integer)
+            For Each memo In {"m2", "m1"}    ' a 1-page memo, then the long one: each preview lays out the memo shown
+                Show(main, memo)
+                Answering(Of PrintPreviewDialog)(Sub(f)
+                                                     Pump(1000)
+                                                     shown.Add(pages)
+                                                     f.Close()
+                                                 End Sub, Sub() main.menuPrintPreview.PerformClick())
+            Next
+            Assert.Equal(1, shown(0))
+            Assert.True(shown(1) > 1, "preview pages: " & shown(1))
 
             OnDialog(Sub(f) CType(f.AcceptButton, Button).PerformClick(), Sub() main.menuPrint.PerformClick())
             Assert.True(pages > 1, "printed pages: " & pages)
