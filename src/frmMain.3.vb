@@ -555,7 +555,7 @@ getOut:
                 If listViews(i).Items(k).Text = ln(j) Then
                     inListView = True
                     ' A clone is inserted because a ListViewItem cannot be in the list twice.
-                    listViews(i).Items.Insert(0, listViews(i).Items(k).Clone)
+                    listViews(i).Items.Insert(0, CloneItem(listViews(i).Items(k)))
                     '' 削除位置調整
                     listViews(i).Items.Remove(listViews(i).Items(k + 1))
                     inListView = False

@@ -552,7 +552,7 @@ Partial Public Class frmMain
         If DesItemIndex > -1 Then
             lv = sender
             If DesItemLast = True Then
-                lv.Items.Add(SrcDragLVItem.Clone)
+                lv.Items.Add(CloneItem(SrcDragLVItem))
             Else
                 If DesItemAfter Then
                     DesItemIndex += 1
@@ -560,7 +560,7 @@ Partial Public Class frmMain
                 ' The clone is inserted before the original is removed, and the original is
                 ' removed by reference. The insert shifts indices, so removing by index here could
                 ' take out the wrong item.
-                lv.Items.Insert(DesItemIndex, SrcDragLVItem.Clone)
+                lv.Items.Insert(DesItemIndex, CloneItem(SrcDragLVItem))
             End If
             Application.DoEvents()
             lv.Items.Remove(SrcDragLVItem)

@@ -357,6 +357,7 @@ Public Class MainWindowTests
             Assert.Equal(tabs, main.TabConMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray())
             Dim lvx As ListView = Lv(main, "仕事")
             Assert.Equal(memos, Titles(lvx))
+            Assert.All(lvx.Items.Cast(Of ListViewItem), Sub(i) Assert.Equal(i.Bounds.Top, i.SubItems(1).Bounds.Top)) ' columns drawn on the row of their memo
             Assert.Equal({2}, lvx.SelectedIndices.Cast(Of Integer).ToArray())
             Assert.Equal(150, lvx.Columns(0).Width)
             Assert.Equal(New Size(700, 650), main.Size)
