@@ -3,7 +3,7 @@
 ''' through frmMain's menus as a user runs them.
 ''' </summary>
 Public Class DialogsTests
-    ' 議事録 / line 2, as RTF that Mono's RichTextBox reads (it reads \uN, and writes no Japanese RTF).
+    ' 議事録 / line 2, as RTF.
     Private Const JapaneseRtf As String = "{\rtf1\ansi\uc1 \u35696?\u20107?\u37682?\par line 2}"
 
     ''' <summary>Starts on a category 仕事 with memos m1, m2... whose .dmt are rtfs, and shows m1.</summary>

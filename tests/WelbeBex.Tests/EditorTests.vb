@@ -1,9 +1,5 @@
 ''' <summary>The memo editor (frmNewMemo) and its commands, opened from the main window as a user opens it.</summary>
 Public Class EditorTests
-    Public Sub New()
-        mainClosing = False ' a global left True by any earlier test's closed main window; editors close themselves while it is
-    End Sub
-
     Private Shared Function OpenMemo(ByVal main As frmMain, ByVal title As String) As frmNewMemo
         main.listViews(0).SelectedItems.Clear()
         main.listViews(0).Items.Cast(Of ListViewItem).First(Function(i) i.Text = title).Selected = True

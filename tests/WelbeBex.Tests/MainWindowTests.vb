@@ -2,7 +2,7 @@
 Public Class MainWindowTests
 
     Private Shared Function Start(ByVal folder As String) As frmMain
-        mainClosing = False : OpenMemos.Clear() : OpenCategs.Clear() : memoNewingNum = 0
+        OpenMemos.Clear() : OpenCategs.Clear() : memoNewingNum = 0
         Return StartMain(folder)
     End Function
 

@@ -86,7 +86,6 @@ Public Class OptionsTests
             Assert.Equal(Color.Lime.ToArgb, bmp.GetPixel(r.X + 3, r.Y + 3).ToArgb)
 
             ' A new memo gets the background colour, no folding and the auto template.
-            mainClosing = False ' an earlier close in this process left it set, which closes memo windows
             main.menuAddMemo.PerformClick()
             Pump(300)
             Dim memo As frmNewMemo = Application.OpenForms.OfType(Of frmNewMemo).Single()
@@ -109,7 +108,6 @@ Public Class OptionsTests
         Try
             SettingData.MemoOptTemplate2 = "二行$$目"
             SettingData.OpenLastMemo = True
-            mainClosing = False ' a new process; an earlier close in this one left it set
             main.listViews(0).Items(0).Selected = True
             main.menuOpenMemo.PerformClick()
             Pump(300)

@@ -3,22 +3,15 @@ Imports System.Reflection
 ''' <summary>Edit > メモの検索 (frmSearchMemo) over the main window's lists and the memo files.</summary>
 Public Class SearchMemoTests
 
-    ' 仕事: 会議メモ, 予定表; 趣味: 会議室の本, 料理, 家計簿 (予算 ten times). Mono's RichTextBox
-    ' writes no Japanese into RTF, so the .dmt files are written here with \u escapes.
+    ' 仕事: 会議メモ, 予定表; 趣味: 会議室の本, 料理, 家計簿 (予算 ten times); each "category\title|text|tags".
     Private Function Folder() As String
         Dim memos = {"仕事\会議メモ|議題" & vbLf & "予算 会議" & vbLf & "=====" & vbLf & "予算案|会議 重要",
                      "仕事\予定表|来週の会議" & vbLf & "出張|予定 重要案件", "趣味\会議室の本|読書 予算|本 重要",
                      "趣味\料理|カレーの予算|", "趣味\家計簿|" & String.Concat(Enumerable.Repeat("予算 ", 10)) & "|お金"}
-        Dim dir As String = NewDataFolder(memos.Select(Function(m) m.Split("|"c)(0)).ToArray())
+        Dim dir As String = NewDataFolder(memos.Select(Function(m) m.Substring(0, m.LastIndexOf("|"c))).ToArray())
         For k = 1 To memos.Length
             Dim p() As String = memos(k - 1).Split("|"c)
-            Dim name As String = Path.Combine(dir, p(0).Split("\"c)(0), "2026121500000" & k)
-            Dim rtf As New Text.StringBuilder("{\rtf1\ansi{\fonttbl{\f0 IPAGothic;}}\f0 ")
-            For Each c As Char In p(1)
-                rtf.Append(If(c = vbLf, "\par ", If(AscW(c) > 127, "\u" & AscW(c) & "?", c)))
-            Next
-            File.WriteAllText(name & ".dmt", rtf.Append("}").ToString())
-            File.WriteAllLines(name & ".set", {"Title=" & p(0).Split("\"c)(1), "Tags=" & p(2)}, Text.Encoding.UTF8)
+            File.WriteAllLines(Path.Combine(dir, p(0).Split("\"c)(0), "2026121500000" & k & ".set"), {"Title=" & p(0).Split("\"c)(1), "Tags=" & p(2)}, Text.Encoding.UTF8)
         Next
         Return dir
     End Function
