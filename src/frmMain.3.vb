@@ -506,6 +506,7 @@ getOut:
             Exit Sub
         End If
         Dim tab As TabPage  'temporaly Tabpage
+        Dim shown As TabPage = tabCon.SelectedTab
         Dim i As Integer
         For i = 0 To tabCon.TabPages.Count - 1
             ':: comp each tabpage name.. do loop
@@ -521,6 +522,8 @@ getOut:
                 Else
                     tabCon.TabPages.Insert(pageNum, tab)
                 End If
+                ' Mono's Insert leaves SelectedIndex as it was, so it names another page than the one shown.
+                tabCon.SelectedTab = shown
                 Exit For
             End If
         Next i

@@ -311,8 +311,9 @@ Partial Public Class frmMain
             Directory.Delete(SettingData.DataFolder & "\" & Category, True)
 
             '元分類のタブを削除
-            TabConMain.TabPages.RemoveAt(TabConMain.SelectedIndex)
             listViews = listViews.Where(Function(lv) lv.Name <> "lv" & Category).ToArray()
+            ' Under Mono, RemoveAt selects the next tab at once (Selected, so handleTabChanged changes Category).
+            TabConMain.TabPages.RemoveAt(TabConMain.SelectedIndex)
             handleTabChanged()
             '新たな構造体を定義
             ReDim MemoOrders(TabConMain.TabPages.Count - 1)

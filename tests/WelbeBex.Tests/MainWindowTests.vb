@@ -233,11 +233,16 @@ Public Class MainWindowTests
             Assert.Equal({"""業務"" 分類のメモが現在、編集中ですので、削除できません。"}, Messages)
             Editor().Close()
             Pump(200)
-            For Each other As String In {"趣味", "旅行"}
-                main.TabConMain.SelectedTab = main.TabConMain.TabPages.Cast(Of TabPage).Single(Function(t) t.Text = other)
+            ' the rightmost tab is deleted while selected: the one before it is shown with its list
+            Do While main.TabConMain.TabCount > 1
+                Dim before As TabPage = main.TabConMain.TabPages(main.TabConMain.TabCount - 2)
+                main.TabConMain.SelectedTab = main.TabConMain.TabPages(main.TabConMain.TabCount - 1)
                 Pump(100)
                 Answering(DialogResult.OK, Sub() main.menuDelCateg.PerformClick())
-            Next
+                Pump(100)
+                Assert.Same(before, main.TabConMain.SelectedTab)
+                Assert.True(Lv(main, before.Text).Visible)
+            Loop
             Messages.Clear()
             Answering(DialogResult.OK, Sub() main.menuDelCateg.PerformClick())
             Assert.Equal({"分類をすべて削除することはできません！"}, Messages)
@@ -350,12 +355,14 @@ Public Class MainWindowTests
             CloseMain()
         End Try
         Assert.Equal("旅行", tabs(2))
+        Directory.CreateDirectory(Path.Combine(folder, "b")) ' now first on disk, after the saved first tab 仕事
         Messages.Clear()
         Answering(DialogResult.OK, Sub() main = Restart())
         Try
             Assert.Empty(Messages)
-            Assert.Equal(tabs, main.TabConMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray())
+            Assert.Equal(tabs.Concat({"b"}), main.TabConMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray())
             Dim lvx As ListView = Lv(main, "仕事")
+            Assert.True(lvx.Visible)
             Assert.Equal(memos, Titles(lvx))
             Assert.All(lvx.Items.Cast(Of ListViewItem), Sub(i) Assert.Equal(i.Bounds.Top, i.SubItems(1).Bounds.Top)) ' columns drawn on the row of their memo
             Assert.Equal({2}, lvx.SelectedIndices.Cast(Of Integer).ToArray())
