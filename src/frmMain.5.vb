@@ -456,6 +456,8 @@ Partial Public Class frmMain
 
             For x = 0 To listViews.Count - 1
                 If listViews(x).Name = "lv" & Category Then ' Selected Tab ID Matched.
+                    ' Mono raises Selected before it shows the page, and a column width set on a hidden list leaves its header under the rows.
+                    TabConMain.SelectedTab.Show()
                     listViews(x).BeginUpdate()
                     For y = 0 To colHeaderCount - 1
                         listViews(x).Columns(y).Width = colHeaderWidths(y)

@@ -289,15 +289,26 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ClickingAColumnSortsTheListSizesAsNumbers()
-        Dim folder As String = NewDataFolder("仕事\b|" & New String("a"c, 3000), "仕事\c|a", "仕事\a|" & New String("a"c, 700))
+        Dim folder As String = NewDataFolder("仕事\b|" & New String("a"c, 3000), "仕事\c|a", "仕事\a|" & New String("a"c, 700), "趣味")
         Dim main As frmMain = Start(folder)
         Try
             Dim lvx As ListView = Lv(main, "仕事")
-            Raise(lvx, "OnColumnClick", New ColumnClickEventArgs(0))
+            For Each t As String In {"趣味", "仕事"} ' to another tab and back
+                main.TabConMain.SelectedTab = Lv(main, t).Parent
+                Pump(100)
+            Next
+            ' a click of the X pointer on the middle of a column's header (the header must be on top of the rows)
+            Dim click = Sub(col As Integer)
+                            Dim x As Integer = lvx.Columns.Cast(Of ColumnHeader).Take(col).Sum(Function(c) c.Width) + lvx.Columns(col).Width \ 2
+                            Dim pt As Point = lvx.PointToScreen(New Point(x, 8))
+                            Process.Start(New ProcessStartInfo("xdotool", "mousemove " & pt.X & " " & pt.Y & " click 1") With {.UseShellExecute = False}).WaitForExit()
+                            Pump(300)
+                        End Sub
+            click(0)
             Assert.Equal({"c", "b", "a"}, Titles(lvx))
-            Raise(lvx, "OnColumnClick", New ColumnClickEventArgs(0))
+            click(0)
             Assert.Equal({"a", "b", "c"}, Titles(lvx))
-            Raise(lvx, "OnColumnClick", New ColumnClickEventArgs(4))
+            click(4)
             Assert.Equal({"c", "a", "b"}, Titles(lvx))
         Finally
             CloseMain()
