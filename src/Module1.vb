@@ -950,9 +950,9 @@ Public Module Module1
                 System.Diagnostics.Process.Start("Excel.exe", String.Format("/R ""{0}""", sFilePath))
             ElseIf ExtName = ".DOC" OrElse ExtName = ".DOCX" Then
                 File.SetAttributes(sFilePath, FileAttributes.ReadOnly)
-                System.Diagnostics.Process.Start(sFilePath)
+                OpenWithDesktop(sFilePath)
             Else
-                System.Diagnostics.Process.Start(sFilePath)
+                OpenWithDesktop(sFilePath)
             End If
         End If
     End Sub

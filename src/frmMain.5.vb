@@ -163,9 +163,9 @@ Partial Public Class frmMain
             a = InStr(e.LinkText, "file:///")
             If a > 0 Then
                 strTmp = Uri.UnescapeDataString(Mid(e.LinkText, a + 8))
-                System.Diagnostics.Process.Start(strTmp)
+                OpenWithDesktop(strTmp)
             Else
-                System.Diagnostics.Process.Start(e.LinkText)
+                OpenWithDesktop(e.LinkText)
             End If
         Catch ex As Exception
             MsgBox("ハイパーリンク：" & e.LinkText & " が開けません！", MsgBoxStyle.Exclamation, "ハイパーリンクエラー")

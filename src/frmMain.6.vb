@@ -219,7 +219,7 @@ Partial Public Class frmMain
 
     Private Sub menuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuHelp.Click
         If File.Exists(Application.StartupPath & "\取扱説明書.doc") = True Then
-            Process.Start(Application.StartupPath & "\取扱説明書.doc", 1)
+            OpenWithDesktop(Application.StartupPath & "\取扱説明書.doc")
         Else
             MsgBox("ヘルプファイル""" & Application.StartupPath & "\取扱説明書.doc" & """ が見つかりません！", MsgBoxStyle.Information, "ヘルプファイル")
         End If
@@ -330,7 +330,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub menuMyHP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuMyHP.Click
-        System.Diagnostics.Process.Start("http://www.memo-maker.example/")
+        OpenWithDesktop("http://www.memo-maker.example/")
     End Sub
 
     Private Sub menuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuSaveAsMemo.Click

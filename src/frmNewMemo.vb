@@ -694,9 +694,9 @@ Public Class frmNewMemo
             If idx > 0 Then
                 Dim s As String = Uri.UnescapeDataString(Mid(e.LinkText, idx + 8))
 
-                System.Diagnostics.Process.Start(s)
+                OpenWithDesktop(s)
             Else
-                System.Diagnostics.Process.Start(e.LinkText)
+                OpenWithDesktop(e.LinkText)
             End If
         Catch ex As Exception
             MsgBox("ハイパーリンク：" & e.LinkText & " が開けません！", MsgBoxStyle.Exclamation, "ハイパーリンクエラー")
