@@ -169,22 +169,28 @@ Public Class DialogsTests
     End Sub
 
     <Fact>
-    Public Sub HelpHomepageAndLinksGoToProcessStart()
-        Dim main As frmMain = StartMain(NewDataFolder("仕事"))
+    Public Sub HelpHomepageAndLinksGoToTheOpener()
+        Dim folder As String = NewDataFolder("仕事")
+        Dim main As frmMain = StartMain(folder)
         Dim doc As String = Path.Combine(Application.StartupPath, "取扱説明書.doc")
         Messages.Clear()
         Try
             Answering(DialogResult.OK, Sub() main.menuHelp.PerformClick())
             Assert.Equal({"ヘルプファイル""" & Application.StartupPath & "\取扱説明書.doc"" が見つかりません！"}, Messages)
 
-            ' Under this Mono, Process.Start of a document or a URL throws (README): this shows it was reached.
+            ' Each target reaches the desktop's opener (xdg-open) as this machine's path or as the URL.
             File.WriteAllText(doc, "")
-            Assert.Throws(Of ComponentModel.Win32Exception)(Sub() main.menuHelp.PerformClick())
-            Assert.Throws(Of ComponentModel.Win32Exception)(Sub() main.menuMyHP.PerformClick())
-            ' A link in a memo: the failure is caught and told.
+            Assert.Equal({doc}, Opened(Sub() main.menuHelp.PerformClick()))
+            Assert.Equal({"http://www.memo-maker.example/"}, Opened(Sub() main.menuMyHP.PerformClick()))
+            ' Links in a memo: a file:/// link opens its file.
+            Dim linked As String = Path.Combine(folder, "日.doc")
+            File.WriteAllText(linked, "")
             Messages.Clear()
-            Answering(DialogResult.OK, Sub() GetType(RichTextBox).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.rtboxMain, {New LinkClickedEventArgs("file:///tmp/%E6%97%A5.doc")}))
-            Assert.Equal({"ハイパーリンク：file:///tmp/%E6%97%A5.doc が開けません！"}, Messages)
+            Answering(DialogResult.OK, Sub()
+                                           Assert.Equal({linked}, Opened(Sub() ClickLink(main.rtboxMain, New Uri(linked).AbsoluteUri)))
+                                           Assert.Equal({"http://example.com/a?b=1"}, Opened(Sub() ClickLink(main.rtboxMain, "http://example.com/a?b=1")))
+                                       End Sub)
+            Assert.Empty(Messages)
         Finally
             File.Delete(doc)
             CloseMain()

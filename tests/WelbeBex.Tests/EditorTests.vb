@@ -238,6 +238,9 @@ Public Class EditorTests
             AnsweringDialog(FileAnswer(txt), Sub() ed.menuInsertFileLink.PerformClick())
             Assert.Equal("note.txt：" & New Uri(txt).AbsoluteUri, r.Text.TrimEnd())
             Assert.Equal(folder, SettingData.FileLinkFolder)
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() Assert.Equal({txt}, Opened(Sub() ClickLink(r, New Uri(txt).AbsoluteUri))))
+            Assert.Empty(Messages)
             ed.Close()
         Finally
             CloseMain()
@@ -467,9 +470,9 @@ Public Class EditorTests
             Dim saved As String = Path.Combine(folder, "saved.txt")
             AnsweringDialog(FileAnswer(saved), Sub() ed.menuSaveAttachedFile.PerformClick())
             Assert.Equal("a.txt", File.ReadAllText(saved))
-            ' Opening extracts the file, then Process.Start of a document throws under this Mono.
+            ' Opening extracts the file and hands it to the desktop's opener.
             File.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt"))
-            Assert.ThrowsAny(Of Exception)(Sub() ed.menuOpenAttachedFile.PerformClick())
+            Assert.Equal({Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt")}, Opened(Sub() ed.menuOpenAttachedFile.PerformClick()))
             Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt")))
 
             main.listViews(0).SelectedItems.Clear()

@@ -76,6 +76,37 @@ Public Module Helpers
         End Try
     End Sub
 
+    ''' <summary>Clicks the link text in box as the user does.</summary>
+    Public Sub ClickLink(ByVal box As RichTextBox, ByVal text As String)
+        GetType(RichTextBox).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New LinkClickedEventArgs(text)})
+    End Sub
+
+    ''' <summary>
+    ''' Runs action with an xdg-open of the test's own first on PATH, which records the target it gets, and
+    ''' returns the targets recorded (each start runs apart, so it waits up to 5 s for the first).
+    ''' </summary>
+    Public Function Opened(ByVal action As Action) As String()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "wbopen" & Guid.NewGuid().ToString("N"))
+        Dim record As String = Path.Combine(dir, "record")
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$1"" >> '" & record & "'" & vbLf)
+        Process.Start(New ProcessStartInfo("chmod", "+x """ & Path.Combine(dir, "xdg-open") & """") With {.UseShellExecute = False}).WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & oldPath)
+        Try
+            action()
+            Dim until As Date = Now.AddSeconds(5)
+            Do Until File.Exists(record) OrElse Now > until
+                Pump(50)
+            Loop
+            Pump(100)
+            Return If(File.Exists(record), File.ReadAllLines(record), New String() {})
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+            Directory.Delete(dir, True)
+        End Try
+    End Function
+
     ''' <summary>
     ''' Runs action; every form of type T that it shows (a dialog of the program) is handed once to answer,
     ''' which fills it in and closes it.
