@@ -470,6 +470,7 @@ Public Class frmNewMemo
         If FontDialog1.ShowDialog() = DialogResult.OK Then
             rtboxContents.SelectionFont = FontDialog1.Font
             rtboxContents.SelectionColor = FontDialog1.Color
+            rtboxContents.Modified = True ' Mono's RichTextBox sets it on no format change
 
         End If
     End Sub
@@ -493,6 +494,7 @@ Public Class frmNewMemo
             If wDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 f1 = wDialog.Font
                 rtboxContents.Font = f1
+                rtboxContents.Modified = True ' Mono's RichTextBox sets it on no format change
             End If
             wDialog.dispose()
         End If
@@ -623,6 +625,9 @@ Public Class frmNewMemo
         ' With IndentSpace on, Tab inserts IndentTabNum spaces instead of a tab character.
         If e.KeyData.Equals(System.Windows.Forms.Keys.Tab) And SettingData.IndentSpace = True Then
             rtboxContents.SelectedText = New String(" "c, SettingData.IndentTabNum)
+            e.SuppressKeyPress = True
+        ElseIf e.KeyData = (Keys.Control Or Keys.V) Then
+            PasteRichText(rtboxContents) ' Mono's own Ctrl+V would throw where PasteRichText does not
             e.SuppressKeyPress = True
         ElseIf e.KeyData.Equals(System.Windows.Forms.Keys.Return) And SettingData.AutoIndent Then
             Try
@@ -818,7 +823,7 @@ Public Class frmNewMemo
          Or data.GetDataPresent(DataFormats.Bitmap) _
          Or data.GetDataPresent(DataFormats.Html) Then
 
-            rtboxContents.Paste()
+            PasteRichText(rtboxContents)
             UnReDo_Enable()
         Else
             MsgBox("貼付けできるデータがありません！", MsgBoxStyle.Information, "貼付けエラー")

@@ -2,10 +2,24 @@
 ' is made from) writes a character above U+00FF as \' and its whole code in hex (\'8AAD for U+8AAD),
 ' which no reader takes back, so the Japanese text of a memo is lost at its first save.
 ' SaveRichText writes the box's RTF with each such character as \uN? instead, which readers take.
+' Mono also ends the last line with \par, which its reader takes for one more, empty line, so every
+' save added a line; SaveRichText leaves that \par out.
+' Paste (SelectedRtf) of rich text at the end of a line that has an empty line after it inserts the
+' text, then throws NullReferenceException placing the caret; PasteRichText places it instead.
 Public Module MonoRichText
+
+    Public Sub PasteRichText(ByVal box As RichTextBox)
+        Try
+            box.Paste()
+        Catch ex As NullReferenceException
+            box.Select(box.SelectionStart, 0)
+        End Try
+    End Sub
 
     Public Sub SaveRichText(ByVal box As RichTextBox, ByVal path As String)
         Dim rtf As String = box.Rtf
+        Dim last As Integer = rtf.LastIndexOf("\par")
+        If last >= 0 AndAlso rtf.Substring(last + 4).Trim() = "}" Then rtf = rtf.Remove(last, 4)
         Dim pos As Integer = Math.Max(rtf.IndexOf("{\*\generator"), 0)
         Dim written As New Text.StringBuilder(rtf.Substring(0, pos))
         For Each c As Char In box.Text

@@ -71,7 +71,9 @@ Public Class EditorTests
 
     <Fact>
     Public Sub EditAndSaveOnClose()
-        Dim main As frmMain = StartMain(NewDataFolder("仕事\会議|議事録です", "仕事\予定|next"))
+        Dim folder As String = NewDataFolder("仕事\会議|議事録です", "仕事\予定|next")
+        File.WriteAllText(Path.Combine(folder, "仕事", "20261215000002.dmt"), "{\rtf1\ansi next\par}") ' as another program writes it
+        Dim main As frmMain = StartMain(folder)
         Try
             SettingData.MemoOptLastPos = True
             Dim ed As frmNewMemo = OpenMemo(main, "会議")
@@ -100,6 +102,19 @@ Public Class EditorTests
             Dim saved As New RichTextBox
             saved.LoadFile(ed.FileName)
             Assert.Equal("議事録++です", saved.Text.TrimEnd())
+            ' edited and closed again and again, a memo keeps its lines
+            For Each memo As String In {"会議3", "会議3", "予定", "予定"}
+                ed = OpenMemo(main, memo)
+                Dim shown As String = Rtb(ed).Text
+                Rtb(ed).Select(0, 0)
+                Rtb(ed).SelectedText = "+"
+                ed.Close()
+                Pump(100)
+                ed = OpenMemo(main, memo)
+                Assert.Equal("+" & shown, Rtb(ed).Text)
+                ed.Close()
+                Pump(100)
+            Next
         Finally
             CloseMain()
         End Try
@@ -107,7 +122,7 @@ Public Class EditorTests
 
     <Fact>
     Public Sub UndoRedoCopyPaste()
-        Dim main As frmMain = StartMain(NewDataFolder("c\m|hello world"))
+        Dim main As frmMain = StartMain(NewDataFolder("c\m|hello world" & vbLf))
         Try
             Clipboard.Clear()
             Dim ed As frmNewMemo = OpenMemo(main, "m")
@@ -116,18 +131,19 @@ Public Class EditorTests
             r.Select(0, 5)
             ed.cmenuCopy.PerformClick()
             Assert.True(ed.menuPaste.Enabled AndAlso ed.cmenuPaste.Enabled AndAlso ed.tsbtnPaste.Enabled)
-            ' Mid-line: Mono's own paste of RTF at the end of a line before an empty last line throws.
-            r.Select(6, 0)
-            ed.tsbtnPaste.PerformClick()
+            ' at the end of a line before an empty last line, by Ctrl+V and by the toolbar; typing goes on after it
+            r.Select(11, 0)
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(r, {New KeyEventArgs(Keys.Control Or Keys.V)})
+            r.SelectedText = "!"
             r.Select(0, 2)
             ed.menuCopy.PerformClick()
-            r.Select(0, 0)
-            ed.cmenuPaste.PerformClick()
+            r.Select(17, 0)
+            ed.tsbtnPaste.PerformClick()
             r.Select(0, 1)
             ed.tsbtnCopy.PerformClick()
             r.Select(0, 0)
-            ed.menuPaste.PerformClick()
-            Assert.Equal("hhehello helloworld", r.Text.TrimEnd())
+            ed.cmenuPaste.PerformClick()
+            Assert.Equal("hhello worldhello!he" & vbLf, r.Text)
             Clipboard.Clear()
             Messages.Clear()
             Answering(DialogResult.OK, Sub() ed.menuPaste.PerformClick())
@@ -258,6 +274,10 @@ Public Class EditorTests
             Assert.Equal({"文字列が選択されてません！"}, Messages)
             r.Select(0, 3)
             AnsweringDialog(AddressOf FontAnswer, Sub() ed.menutSelectionFont.PerformClick())
+            ed.Close() ' a font change alone is saved
+            Pump(100)
+            ed = OpenMemo(main, "m")
+            r = Rtb(ed)
             r.Select(1, 1)
             Assert.Equal(14, r.SelectionFont.Size)
             Assert.Equal(Color.Green.ToArgb(), r.SelectionColor.ToArgb())
@@ -270,6 +290,10 @@ Public Class EditorTests
             AnsweringDialog(AddressOf FontAnswer, Sub() Answering(DialogResult.OK, Sub() ed.menuFontAll.PerformClick()))
             Assert.Equal(14, r.Font.Size)
             ed.Close()
+            Pump(100)
+            r = Rtb(OpenMemo(main, "m"))
+            r.Select(4, 1)
+            Assert.Equal(14, r.SelectionFont.Size)
         Finally
             CloseMain()
         End Try
