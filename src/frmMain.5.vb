@@ -312,7 +312,7 @@ Partial Public Class frmMain
 
             '元分類のタブを削除
             listViews = listViews.Where(Function(lv) lv.Name <> "lv" & Category).ToArray()
-            ' Under Mono, RemoveAt selects the next tab at once (Selected, so handleTabChanged changes Category).
+            ' Under Mono, RemoveAt selects another tab at once, and its Selected event changes Category, so the list goes first.
             TabConMain.TabPages.RemoveAt(TabConMain.SelectedIndex)
             handleTabChanged()
             '新たな構造体を定義
