@@ -313,6 +313,8 @@ Partial Public Class frmMain
             '元分類のタブを削除
             listViews = listViews.Where(Function(lv) lv.Name <> "lv" & Category).ToArray()
             ' Under Mono, RemoveAt selects another tab at once, and its Selected event changes Category, so the list goes first.
+            ' Under Mono, removing the page that holds the focus moves it to the tab strip while its index still names that page, which throws, so the tab strip takes it first.
+            TabConMain.Focus()
             TabConMain.TabPages.RemoveAt(TabConMain.SelectedIndex)
             handleTabChanged()
             '新たな構造体を定義

@@ -233,10 +233,13 @@ Public Class MainWindowTests
             Assert.Equal({"""業務"" 分類のメモが現在、編集中ですので、削除できません。"}, Messages)
             Editor().Close()
             Pump(200)
-            ' the rightmost tab is deleted while selected: the one before it is shown with its list
+            ' the rightmost tab is deleted while selected and its list has the focus with no memo selected (a click
+            ' below its rows): the one before it is shown with its list
             Do While main.TabConMain.TabCount > 1
                 Dim before As TabPage = main.TabConMain.TabPages(main.TabConMain.TabCount - 2)
                 main.TabConMain.SelectedTab = main.TabConMain.TabPages(main.TabConMain.TabCount - 1)
+                Pump(100)
+                Lv(main, main.TabConMain.SelectedTab.Text).Focus()
                 Pump(100)
                 Answering(DialogResult.OK, Sub() main.menuDelCateg.PerformClick())
                 Pump(100)
