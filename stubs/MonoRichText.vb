@@ -5,7 +5,8 @@
 ' Mono also ends the last line with \par, which its reader takes for one more, empty line, so every
 ' save added a line; SaveRichText leaves that \par out.
 ' Paste (SelectedRtf) of rich text at the end of a line that has an empty line after it inserts the
-' text, then throws NullReferenceException placing the caret; PasteRichText places it instead.
+' text, then throws NullReferenceException placing the caret, before it marks the box modified;
+' PasteRichText places the caret and marks the box modified instead, so the paste is saved at close.
 Public Module MonoRichText
 
     Public Sub PasteRichText(ByVal box As RichTextBox)
@@ -13,6 +14,7 @@ Public Module MonoRichText
             box.Paste()
         Catch ex As NullReferenceException
             box.Select(box.SelectionStart, 0)
+            box.Modified = True ' the text went in
         End Try
     End Sub
 
