@@ -59,6 +59,12 @@ Public Class frmEncryptMemo
                 Exit Sub
             End If
 
+            If tboxKeyNew.Text <> tboxKeyNew2.Text Then
+                MsgBox("新しい設定は再入力と異なります！", MsgBoxStyle.Exclamation, "登録エラー")
+                tboxKeyNew.Focus()
+                Exit Sub
+            End If
+
             KeyNew = tboxKeyNew.Text
             ' Nothing was registered before, so the current key is reported as empty.
             keyCur = ""

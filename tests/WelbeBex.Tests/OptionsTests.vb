@@ -197,7 +197,7 @@ Public Class OptionsTests
         Try
             SettingData.License.Level = 2
             Messages.Clear()
-            ' Ticking the box with no password opens the registration; it is kept even on Cancel.
+            ' Ticking the box with no password opens the registration (typed twice); it is kept even on Cancel.
             WithOptions(main, Sub(f)
                                   Answering(Of frmEncryptMemo)(Sub(d)
                                                                    Assert.Equal("起動パスワードの登録", d.lblTitle.Text)
@@ -206,13 +206,15 @@ Public Class OptionsTests
                                                                        Answering(DialogResult.OK, Sub() d.btnOK.PerformClick())
                                                                    Next
                                                                    d.tboxKeyNew.Text = "ab12"
+                                                                   d.tboxKeyNew2.Text = "ab21"
+                                                                   Answering(DialogResult.OK, Sub() d.btnOK.PerformClick())
                                                                    d.tboxKeyNew2.Text = "ab12"
                                                                    d.btnOK.PerformClick()
                                                                End Sub, Sub() f.cboxStartPass.Checked = True)
                                   f.btnCancel.PerformClick()
                               End Sub)
             Assert.Equal({"4文字以上で入力してください。", "先頭文字にはスペースを入れないでください！", "最後尾文字にはスペースを入れないでください！",
-                          "全角文字が含まれています！", "半角英数記号以外の文字が含まれています！", "4文字以上で入力してください。"}, Messages)
+                          "全角文字が含まれています！", "半角英数記号以外の文字が含まれています！", "4文字以上で入力してください。", "新しい設定は再入力と異なります！"}, Messages)
             Assert.Equal("ab12", SettingData.StartPass)
             Assert.False(SettingData.bStartPass)
 
