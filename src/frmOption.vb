@@ -173,10 +173,18 @@ Public Class frmOption
         Dim sName As String
         Dim iPos As Integer
 
+        ' The tab width is checked before anything is written, so that a wrong entry changes no
+        ' setting. Below 1, Tab in a memo would insert nothing, or fail when it is negative.
+        If Not IsNumeric(tboxTabNum.Text) OrElse CDbl(tboxTabNum.Text) < 1 Then
+            MsgBox("タブでのインデント桁数は1以上の数字で入力してください。", MsgBoxStyle.Exclamation, "入力エラー")
+            TabControl1.SelectedTab = tpBase
+            tboxTabNum.Focus()
+            Exit Sub
+        End If
+
         '基本タブ
         SettingData.AutoIndent = cboxAutoIndent.Checked
         SettingData.IndentSpace = cboxTabToSpace.Checked
-        ' Non-numeric text makes CInt throw after AutoIndent and IndentSpace are already written.
         SettingData.IndentTabNum = CInt(tboxTabNum.Text)
 
         SettingData.EncNameIn = CStr(comboxEncIn.SelectedItem)

@@ -54,6 +54,11 @@ Public Class OptionsTests
             Answering(Of frmOption)(Sub(f)
                                         f.cboxAutoIndent.Checked = False
                                         f.cboxTabToSpace.Checked = False
+                                        For Each bad As String In {"abc", "", "-4"} ' a wrong tab width is refused and writes nothing
+                                            f.tboxTabNum.Text = bad
+                                            Answering(DialogResult.OK, Sub() f.btnOK.PerformClick())
+                                        Next
+                                        Assert.True(SettingData.AutoIndent AndAlso f.Visible)
                                         f.tboxTabNum.Text = "8"
                                         f.cboxFold.Checked = False
                                         f.cboxAutoPos.Checked = False
