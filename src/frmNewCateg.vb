@@ -40,24 +40,24 @@ Public Class frmNewCateg
             End If
         Next
 
-        ' Only a name of exactly "." is caught here.
-        If tboxCateg.Text = "." Then
+        ' A name of periods alone ("." or "..") would be the data folder or its parent.
+        If tboxCateg.Text.Trim("."c) = "" Then
             MsgBox(".(ピリオド)だけの名前は入力できません！", MsgBoxStyle.Exclamation)
             tboxCateg.Focus()
             Exit Sub
         End If
 
-        ' Only a name of exactly one half- or full-width space is caught.
-        If tboxCateg.Text = "　" Or tboxCateg.Text = " " Then
+        ' A name of half- or full-width spaces alone.
+        If tboxCateg.Text.Trim(" "c, "　"c) = "" Then
             MsgBox("スペースだけの名前は入力できません！", MsgBoxStyle.Exclamation)
             tboxCateg.Focus()
             Exit Sub
         End If
 
-        ' Case-sensitive match against existing tabs. In rename mode an unchanged name matches its
-        ' own tab and is refused.
+        ' Match against existing tabs, ignoring case as Windows' file names do. In rename mode an
+        ' unchanged name matches its own tab and is refused.
         For i = 0 To frmMain.TabConMain.TabPages.Count - 1
-            If tboxCateg.Text = frmMain.TabConMain.TabPages(i).Text Then
+            If String.Equals(tboxCateg.Text, frmMain.TabConMain.TabPages(i).Text, StringComparison.OrdinalIgnoreCase) Then
                 MsgBox("この分類名は、既に存在しています！" & vbCrLf & "違う名前を入力してください。", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If

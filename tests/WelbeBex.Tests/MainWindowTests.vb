@@ -175,22 +175,23 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CategoriesAreCheckedAddedRenamedAndDeleted()
-        Dim folder As String = NewDataFolder("仕事\会議|a", "予定")
+        Dim folder As String = NewDataFolder("仕事\会議|a", "Work")
         Dim main As frmMain = Start(folder)
         Try
             Messages.Clear()
             Answering(DialogResult.OK,
                       Sub() Answering(Of frmNewCateg)(
                           Sub(f)
-                              For Each bad As String In {"", "a/b", ".", " ", "仕事"}
+                              For Each bad As String In {"", "a/b", ".", "..", " ", "仕事", "work"}
                                   f.tboxCateg.Text = bad
                                   f.btnOK.PerformClick()
                               Next
                               f.tboxCateg.Text = "趣味"
                               f.btnOK.PerformClick()
                           End Sub, Sub() main.menuAddCateg.PerformClick()))
+            Dim twice As String = "この分類名は、既に存在しています！" & vbCrLf & "違う名前を入力してください。"
             Assert.Equal({"分類名を入力してください！", "/ が含まれる名前は入力できません！", ".(ピリオド)だけの名前は入力できません！",
-                          "スペースだけの名前は入力できません！", "この分類名は、既に存在しています！" & vbCrLf & "違う名前を入力してください。"}, Messages)
+                          ".(ピリオド)だけの名前は入力できません！", "スペースだけの名前は入力できません！", twice, twice}, Messages)
             Assert.True(Directory.Exists(Path.Combine(folder, "趣味")))
             Assert.Equal("趣味", main.TabConMain.TabPages(2).Text)
 
@@ -206,12 +207,12 @@ Public Class MainWindowTests
             Assert.Equal("業務:", it.SubItems(1).Text)
             Assert.Equal("業務\20261215000001", it.SubItems(5).Text)
 
-            main.TabConMain.SelectedTab = main.TabConMain.TabPages.Cast(Of TabPage).Single(Function(t) t.Text = "予定")
+            main.TabConMain.SelectedTab = main.TabConMain.TabPages.Cast(Of TabPage).Single(Function(t) t.Text = "Work")
             Pump(100)
             Messages.Clear()
             Answering(DialogResult.OK, Sub() main.menuDelCateg.PerformClick())
-            Assert.Equal({"""予定"" 分類を削除してもいいですか？"}, Messages)
-            Assert.False(Directory.Exists(Path.Combine(folder, "予定")))
+            Assert.Equal({"""Work"" 分類を削除してもいいですか？"}, Messages)
+            Assert.False(Directory.Exists(Path.Combine(folder, "Work")))
             Answering(Of frmNewCateg)(Sub(f)
                                           f.tboxCateg.Text = "旅行"
                                           f.btnOK.PerformClick()
