@@ -98,8 +98,12 @@ Public Class frmNewMemo
 
             Tags = comboxTags.Text
             ' The file name is the creation time to the second (14 digits, yyyyMMddHHmmss), under
-            ' the category folder.
+            ' the category folder; a memo made in the same second waits for the next one.
             Dim fn As String = Format(Now, "yyyyMMddHHmmss")
+            Do While IO.File.Exists(SettingData.DataFolder & "\" & Category & "\" & fn & ".dmt")
+                Threading.Thread.Sleep(100)
+                fn = Format(Now, "yyyyMMddHHmmss")
+            Loop
             FileName = SettingData.DataFolder & "\" & Category & "\" & fn & ".dmt"
             ' The new memo is written to disk at once, so the file already exists when FormClosing
             ' reads its FileInfo. memoNewingNum is decremented again there for new memos only.
