@@ -410,7 +410,7 @@ Public Class frmNewMemo
 
     End Function
     ''' <summary>
-    ''' Finds a title not present in the selected tab's list. If the title contains no "(", the
+    ''' Finds a title not present in this memo's category list. If the title contains no "(", the
     ''' first clash appends "(2)" and later clashes replace everything after the first "(" with the
     ''' next number. For example, "新規タイトル" becomes "新規タイトル(2)" and then "新規タイトル(3)". A title already
     ''' containing "(" starts counting at 1.
@@ -424,10 +424,11 @@ Public Class frmNewMemo
 
         newTitle = sTitle
         For idx = 0 To frmMain.listViews.Count - 1
-            If frmMain.listViews(idx).Name = "lv" & frmMain.TabConMain.SelectedTab.Text Then
+            If frmMain.listViews(idx).Name = "lv" & Category Then
                 Exit For
             End If
         Next
+        If idx = frmMain.listViews.Count Then Return newTitle ' the category was deleted while the memo was open
 
         Do While True
             For pt = 0 To frmMain.listViews(idx).Items.Count - 1
@@ -1046,7 +1047,7 @@ INSERTPROC:
 
     ''' <summary>
     ''' Polls every 500 ms. When the main window is closing, a new memo first gets a title unused in
-    ''' the selected tab's list, then the window closes. If FormClosing cancels, the next tick tries
+    ''' its category's list, then the window closes. If FormClosing cancels, the next tick tries
     ''' again.
     ''' </summary>
     Private Sub WatchClosing_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WatchClosing.Tick

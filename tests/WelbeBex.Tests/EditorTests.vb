@@ -414,7 +414,7 @@ Public Class EditorTests
     End Sub
     <Fact>
     Public Sub TopMostAndClosingWithTheMainWindow()
-        Dim folder As String = NewDataFolder("c\m|one", "c\n|two")
+        Dim folder As String = NewDataFolder("c\m|one", "c\n|two", "d")
         Dim main As frmMain = StartMain(folder)
         Dim editors As frmNewMemo()
         Try
@@ -429,13 +429,19 @@ Public Class EditorTests
             editors = Application.OpenForms.OfType(Of frmNewMemo)().ToArray()
             Assert.Equal(3, editors.Length)
             Rtb(editors(2)).Text = "new text"
+            ' a second new memo of the same title, closed while another category's tab is shown
+            main.menuAddMemo.PerformClick()
+            Pump(200)
+            editors = Application.OpenForms.OfType(Of frmNewMemo)().ToArray()
+            main.TabConMain.SelectTab(main.TabConMain.TabPages.Cast(Of TabPage).Single(Function(t) t.Text = "d"))
         Finally
-            CloseMain()
+            Answering(DialogResult.OK, AddressOf CloseMain)
         End Try
         Assert.Empty(Application.OpenForms.OfType(Of frmNewMemo)())
         Assert.True(editors.All(Function(f) f.done))
         Dim sets As String() = Directory.GetFiles(Path.Combine(folder, "c"), "*.set").Select(Function(f) File.ReadAllLines(f)(0)).ToArray()
         Assert.Contains("Title=新規タイトル", sets)
+        Assert.Contains("Title=新規タイトル(2)", sets)
     End Sub
     <Fact>
     Public Sub TagsDialogLevel2()
