@@ -288,6 +288,7 @@ Public Class frmNewMemo
 
         Catch
             MsgBox("メモが保存されませんでした！　エラー内容：" & Err.Description, MsgBoxStyle.Critical, "メモファイルの書込みエラー")
+            e.Cancel = True ' the window stays open with the edits, and the memo stays open in the bookkeeping
             Exit Sub
         End Try
 

@@ -97,6 +97,11 @@ Public Class EditorTests
             Assert.Equal({"現分類内で、タイトルが重複しています。変更してください。"}, Messages)
             Assert.True(ed.Visible)
             ed.tboxTitle.Text = "会議3"
+            ' a save that fails (its folder is gone) keeps the window and its edits
+            Directory.Move(Path.Combine(folder, "仕事"), folder & "x")
+            Answering(DialogResult.OK, Sub() ed.Close())
+            Assert.True(ed.Visible)
+            Directory.Move(folder & "x", Path.Combine(folder, "仕事"))
             ed.Close()
             Pump(100)
             Dim saved As New RichTextBox
