@@ -292,7 +292,7 @@ Public Class frmNewMemo
             Exit Sub
         End Try
 
-        OpenCategs.Remove(Category)
+        If Create = False Then OpenCategs.Remove(Category) ' a new memo was not added there
         OpenMemos.Remove(Category & "\" & System.IO.Path.GetFileNameWithoutExtension(FileName))
 
         '開いていたと思われる対象のタブを取得
