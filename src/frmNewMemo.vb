@@ -1101,6 +1101,11 @@ INSERTPROC:
             ' Unlike the drop path, the names returned by AddCompZip are listed here. The folder
             ' of the first chosen file is remembered.
             wf = AddCompZip(rFiles, Mid(FileName, 1, FileName.Length - 4) & ".zip")
+            If InStr(wf(0), "Error") <> 0 Then
+                MsgBox(wf(0), MsgBoxStyle.Critical, "添付ファイルの追加エラー")
+                dig.Dispose()
+                Exit Sub
+            End If
 
             AddLV(lvAttachFiles, wf, False)
             SettingData.AddFileFolder = IO.Path.GetDirectoryName(dig.FileNames(0))
