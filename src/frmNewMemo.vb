@@ -585,7 +585,9 @@ Public Class frmNewMemo
             Case ".JPG", ".PNG", ".GIF", ".BMP"
                 'データはイメージの場合
 
-                img = New Bitmap(s(0))
+                Using fileImg As New Bitmap(s(0)) ' a copy goes on, so the file is not held open
+                    img = New Bitmap(fileImg)
+                End Using
                 Clipboard.Clear()
                 Clipboard.SetImage(img)
                 fta = DataFormats.GetFormat(DataFormats.Bitmap)
@@ -730,14 +732,17 @@ Public Class frmNewMemo
             Dim img As Image
 
             Try
-                img = New Bitmap(OpenFileDialog1.FileName)
+                Using fileImg As New Bitmap(OpenFileDialog1.FileName) ' a copy goes on, so the file is not held open
+                    img = New Bitmap(fileImg)
+                End Using
             Catch
                 MsgBox("指定された画像ファイル： """ & OpenFileDialog1.FileName & """が挿入できません！", MsgBoxStyle.Information)
                 Exit Sub
             End Try
 
             ' The image is inserted through the clipboard, so the clipboard's previous contents
-            ' are replaced.
+            ' are replaced. The clipboard keeps the copy: Mono reads it whenever the clipboard is
+            ' asked, so it is not disposed here.
             Clipboard.SetImage(img)
             rtboxContents.Paste()
             SettingData.ImageFolder = IO.Path.GetDirectoryName(OpenFileDialog1.FileName)
