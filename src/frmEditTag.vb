@@ -32,8 +32,8 @@ Public Class frmEditTag
         Dim tgs As String()
         Dim i As Integer
 
-        ' A tag already present as a word is not added twice.
-        tgs = Split(tboxTags.Text, " ")
+        ' A tag already present as a word (between half- or full-width spaces) is not added twice.
+        tgs = Split(Replace(tboxTags.Text, "　", " "), " ")
         For i = 0 To tgs.Length - 1
             If comboxTags.Text = tgs(i) Then Exit Sub  '既に入力済の場合は加えない。
         Next
