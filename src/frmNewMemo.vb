@@ -98,8 +98,12 @@ Public Class frmNewMemo
 
             Tags = comboxTags.Text
             ' The file name is the creation time to the second (14 digits, yyyyMMddHHmmss), under
-            ' the category folder.
+            ' the category folder; a memo made in the same second waits for the next one.
             Dim fn As String = Format(Now, "yyyyMMddHHmmss")
+            Do While IO.File.Exists(SettingData.DataFolder & "\" & Category & "\" & fn & ".dmt")
+                Threading.Thread.Sleep(100)
+                fn = Format(Now, "yyyyMMddHHmmss")
+            Loop
             FileName = SettingData.DataFolder & "\" & Category & "\" & fn & ".dmt"
             ' The new memo is written to disk at once, so the file already exists when FormClosing
             ' reads its FileInfo. memoNewingNum is decremented again there for new memos only.
@@ -284,10 +288,11 @@ Public Class frmNewMemo
 
         Catch
             MsgBox("メモが保存されませんでした！　エラー内容：" & Err.Description, MsgBoxStyle.Critical, "メモファイルの書込みエラー")
+            e.Cancel = True ' the window stays open with the edits, and the memo stays open in the bookkeeping
             Exit Sub
         End Try
 
-        OpenCategs.Remove(Category)
+        If Create = False Then OpenCategs.Remove(Category) ' a new memo was not added there
         OpenMemos.Remove(Category & "\" & System.IO.Path.GetFileNameWithoutExtension(FileName))
 
         '開いていたと思われる対象のタブを取得
@@ -406,7 +411,7 @@ Public Class frmNewMemo
 
     End Function
     ''' <summary>
-    ''' Finds a title not present in the selected tab's list. If the title contains no "(", the
+    ''' Finds a title not present in this memo's category list. If the title contains no "(", the
     ''' first clash appends "(2)" and later clashes replace everything after the first "(" with the
     ''' next number. For example, "新規タイトル" becomes "新規タイトル(2)" and then "新規タイトル(3)". A title already
     ''' containing "(" starts counting at 1.
@@ -420,10 +425,11 @@ Public Class frmNewMemo
 
         newTitle = sTitle
         For idx = 0 To frmMain.listViews.Count - 1
-            If frmMain.listViews(idx).Name = "lv" & frmMain.TabConMain.SelectedTab.Text Then
+            If frmMain.listViews(idx).Name = "lv" & Category Then
                 Exit For
             End If
         Next
+        If idx = frmMain.listViews.Count Then Return newTitle ' the category was deleted while the memo was open
 
         Do While True
             For pt = 0 To frmMain.listViews(idx).Items.Count - 1
@@ -579,7 +585,9 @@ Public Class frmNewMemo
             Case ".JPG", ".PNG", ".GIF", ".BMP"
                 'データはイメージの場合
 
-                img = New Bitmap(s(0))
+                Using fileImg As New Bitmap(s(0)) ' a copy goes on, so the file is not held open
+                    img = New Bitmap(fileImg)
+                End Using
                 Clipboard.Clear()
                 Clipboard.SetImage(img)
                 fta = DataFormats.GetFormat(DataFormats.Bitmap)
@@ -724,14 +732,17 @@ Public Class frmNewMemo
             Dim img As Image
 
             Try
-                img = New Bitmap(OpenFileDialog1.FileName)
+                Using fileImg As New Bitmap(OpenFileDialog1.FileName) ' a copy goes on, so the file is not held open
+                    img = New Bitmap(fileImg)
+                End Using
             Catch
                 MsgBox("指定された画像ファイル： """ & OpenFileDialog1.FileName & """が挿入できません！", MsgBoxStyle.Information)
                 Exit Sub
             End Try
 
             ' The image is inserted through the clipboard, so the clipboard's previous contents
-            ' are replaced.
+            ' are replaced. The clipboard keeps the copy: Mono reads it whenever the clipboard is
+            ' asked, so it is not disposed here.
             Clipboard.SetImage(img)
             rtboxContents.Paste()
             SettingData.ImageFolder = IO.Path.GetDirectoryName(OpenFileDialog1.FileName)
@@ -1042,7 +1053,7 @@ INSERTPROC:
 
     ''' <summary>
     ''' Polls every 500 ms. When the main window is closing, a new memo first gets a title unused in
-    ''' the selected tab's list, then the window closes. If FormClosing cancels, the next tick tries
+    ''' its category's list, then the window closes. If FormClosing cancels, the next tick tries
     ''' again.
     ''' </summary>
     Private Sub WatchClosing_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WatchClosing.Tick
@@ -1095,6 +1106,11 @@ INSERTPROC:
             ' Unlike the drop path, the names returned by AddCompZip are listed here. The folder
             ' of the first chosen file is remembered.
             wf = AddCompZip(rFiles, Mid(FileName, 1, FileName.Length - 4) & ".zip")
+            If InStr(wf(0), "Error") <> 0 Then
+                MsgBox(wf(0), MsgBoxStyle.Critical, "添付ファイルの追加エラー")
+                dig.Dispose()
+                Exit Sub
+            End If
 
             AddLV(lvAttachFiles, wf, False)
             SettingData.AddFileFolder = IO.Path.GetDirectoryName(dig.FileNames(0))
