@@ -417,9 +417,9 @@ Public Class frmSearchMemo
         '入力チェック：デート
         MemoSearchDateFrom = Trim(comboxDateFrom.Text)
         If MemoSearchDateFrom <> "" Then
-            ' Dates must be YYYYMMDD: 8 characters, year 1949 or later, month 01 to 12 and day 01
-            ' to 31. The first failing part moves focus back to its box.
-            If MemoSearchDateFrom.Length <> 8 Then
+            ' Dates must be YYYYMMDD: 8 digits, year 1949 or later, month 01 to 12 and a day of
+            ' that month. The first failing part moves focus back to its box.
+            If Not MemoSearchDateFrom Like "[0-9][0-9][0-9][0-9][0-9][0-9][0-9][0-9]" Then
                 MsgBox("時刻は、8文字で入力してください！", MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateFrom.Focus()
                 Exit Sub
@@ -442,8 +442,8 @@ Public Class frmSearchMemo
             End If
 
             refDay = CInt(Mid(MemoSearchDateFrom, 7, 2))
-            If refDay < 1 Or refDay > 31 Then
-                MsgBox("日は、01～31 で入力してください！！", _
+            If refDay < 1 Or refDay > Date.DaysInMonth(refYear, refMonth) Then
+                MsgBox("日は、01～" & Date.DaysInMonth(refYear, refMonth) & " で入力してください！！", _
                        MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateFrom.Focus()
                 Exit Sub
@@ -452,7 +452,7 @@ Public Class frmSearchMemo
         End If
         MemoSearchDateTo = Trim(comboxDateTo.Text)
         If MemoSearchDateTo <> "" Then
-            If MemoSearchDateTo.Length <> 8 Then
+            If Not MemoSearchDateTo Like "[0-9][0-9][0-9][0-9][0-9][0-9][0-9][0-9]" Then
                 MsgBox("時刻は、8文字で入力してください！", MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateTo.Focus()
                 Exit Sub
@@ -475,8 +475,8 @@ Public Class frmSearchMemo
             End If
 
             refDay = CInt(Mid(MemoSearchDateTo, 7, 2))
-            If refDay < 1 Or refDay > 31 Then
-                MsgBox("日は、01～31 で入力してください！！", _
+            If refDay < 1 Or refDay > Date.DaysInMonth(refYear, refMonth) Then
+                MsgBox("日は、01～" & Date.DaysInMonth(refYear, refMonth) & " で入力してください！！", _
                        MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateTo.Focus()
                 Exit Sub

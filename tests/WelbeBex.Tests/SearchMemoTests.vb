@@ -192,7 +192,7 @@ Public Class SearchMemoTests
             Messages.Clear()
             Answering(DialogResult.OK, Sub()
                                            Search(f, "", "")
-                                           For Each d In {"2020011", "19481231", "20201301", "20200132"}
+                                           For Each d In {"2020011", "19481231", "20201301", "20200132", "2020ab01", "20210230", "２０２００００１"}
                                                f.comboxDateFrom.Text = d
                                                f.btnSearch.PerformClick()
                                            Next
@@ -201,7 +201,8 @@ Public Class SearchMemoTests
                                            f.btnSearch.PerformClick()
                                        End Sub)
             Assert.Equal({"検索条件が入力されてません！", "時刻は、8文字で入力してください！", "年は、1949年以上で入力してください！！",
-                          "月は、01～12 で入力してください！！", "日は、01～31 で入力してください！！", "月は、01～12 で入力してください！！"}, Messages)
+                          "月は、01～12 で入力してください！！", "日は、01～31 で入力してください！！", "時刻は、8文字で入力してください！",
+                          "日は、01～28 で入力してください！！", "時刻は、8文字で入力してください！", "月は、01～12 で入力してください！！"}, Messages)
             Assert.Equal(0, f.lvResult.Items.Count)
         Finally
             Finish()
@@ -253,6 +254,10 @@ Public Class SearchMemoTests
             f.comboxAttachFilesAndOr.SelectedItem = "OR"
             f.btnSearch.PerformClick()
             Assert.Equal({"家計簿/趣味:お金/2/2", "会議メモ/仕事:会議 重要/1/1"}, Rows(f))
+            ' A memo without attachments is not found by its date alone.
+            f.comboxDateFrom.Text = "20190101"
+            f.btnSearch.PerformClick()
+            Assert.Equal(Sorted({"会議メモ", "家計簿"}), Sorted(Titles(f)))
 
             f.btnClearCond.PerformClick()
             f.comboxDateFrom.Text = "20200101"
