@@ -1042,9 +1042,7 @@ Exit_Proc:
             '添付ファイル名検索
             If SearchAttachFiles <> "" Then
                 tmpArryHead = Split(SearchAttachFiles, "|")
-                ' With no zip and no earlier hit, the item is neither added nor dropped here, so a
-                ' later date condition can still add it. With an earlier hit, the missing zip
-                ' rejects the item.
+                ' With no zip the item is dropped; with an earlier hit, its entry is taken back too.
                 If File.Exists(SettingData.DataFolder & "\" & _
                                searchLV.Items(i).SubItems(5).Text & ".zip") Then
 
@@ -1088,6 +1086,7 @@ Exit_Proc:
                     End If
                 Else
                     If bHitFirst = False Then
+                        GoTo NEXT_ITEM
                     Else
                         If ResultCount > 0 Then
                             ResultCount -= 1
