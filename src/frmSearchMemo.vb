@@ -262,9 +262,10 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxTitle.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxTitle.Text
+            tmpStr = comboxTitle.Text & ","
         End If
-        ' An empty list leaves the earlier saved history unchanged.
+        ' With no items, and so no saved history, the typed text alone is saved; the separator
+        ' added to it is cut off below like the last one of a list.
         If tmpStr <> "" Then
             SettingData.MemoSearchTitle = Mid(tmpStr, 1, tmpStr.Length - 1)
         End If
@@ -278,7 +279,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxTags.Items(i).ToString & " "
         Next
         If tmpStr = "" Then
-            tmpStr = comboxTags.Text
+            tmpStr = comboxTags.Text & " "
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchTags = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -294,7 +295,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxContents.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxContents.Text
+            tmpStr = comboxContents.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.recentFindTexts = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -309,7 +310,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxAttachFiles.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxAttachFiles.Text
+            tmpStr = comboxAttachFiles.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchAttachFiles = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -324,7 +325,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxDateFrom.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxDateFrom.Text
+            tmpStr = comboxDateFrom.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchDateFrom = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -338,7 +339,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxDateTo.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxDateTo.Text
+            tmpStr = comboxDateTo.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchDateTo = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -593,7 +594,7 @@ Public Class frmSearchMemo
                 SettingData.MemoSearchcolHeadWFixed(i) = ResultColHeaders(i).Width
             Next
             '列幅の設定を設定データに保存(動的部分)
-            For i = 3 To 3 + strHeaders.Count - 1
+            For i = 3 To ResultColHeaders.Count - 1
                 '一度書かれた最大数を越えた場合は終わり
                 If i > ResultColHeaders.Count - 1 Then
                     Exit For
@@ -1251,6 +1252,7 @@ Exit_Proc:
 NEXT_ITEM:
 
         Next
+        rtext.Dispose()
 
     End Sub
 
