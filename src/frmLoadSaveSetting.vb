@@ -87,7 +87,7 @@ Partial Public Class frmLoadSaveSetting
         For i = 0 To lvSetName.Items.Count - 1
             If tboxSetName.Text = lvSetName.Items(i).Text Then
                 If MsgBox(tboxSetName.Text & " を上書きしてもいいですか？", _
-                           vbQuestion + vbYesNo + MsgBoxStyle.Critical) = vbNo Then
+                           vbQuestion + vbYesNo) = vbNo Then
                     ' Answering No keeps the dialog open with nothing changed.
                     Exit Sub
                 End If
@@ -138,12 +138,16 @@ Partial Public Class frmLoadSaveSetting
                     sPath = SettingData.MemoSearchCondFolder
                     sExt = ".sea"
             End Select
-            ' File.Delete raises no error for a missing file, so the row is still removed. Any
-            ' other exception ends in the selection prompt.
+            ' File.Delete raises no error for a missing file, so the row is still removed. With no
+            ' row selected the prompt is shown; a failed delete shows its error and keeps the row.
             System.IO.File.Delete(sPath & "\" & lvSetName.SelectedItems(0).Text & sExt)
             lvSetName.Items.Remove(lvSetName.SelectedItems(0))
             tboxSetName.Text = ""
-        Catch
+        Catch ex As Exception
+            If lvSetName.SelectedItems.Count > 0 Then
+                MsgBox("削除できませんでした。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             MsgBox("削除したい設定名を選択してください。", MsgBoxStyle.Exclamation)
             Exit Sub
         End Try
