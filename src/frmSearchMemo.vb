@@ -262,9 +262,10 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxTitle.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxTitle.Text
+            tmpStr = comboxTitle.Text & ","
         End If
-        ' An empty list leaves the earlier saved history unchanged.
+        ' With no items, and so no saved history, the typed text alone is saved; the separator
+        ' added to it is cut off below like the last one of a list.
         If tmpStr <> "" Then
             SettingData.MemoSearchTitle = Mid(tmpStr, 1, tmpStr.Length - 1)
         End If
@@ -278,7 +279,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxTags.Items(i).ToString & " "
         Next
         If tmpStr = "" Then
-            tmpStr = comboxTags.Text
+            tmpStr = comboxTags.Text & " "
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchTags = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -294,7 +295,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxContents.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxContents.Text
+            tmpStr = comboxContents.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.recentFindTexts = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -309,7 +310,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxAttachFiles.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxAttachFiles.Text
+            tmpStr = comboxAttachFiles.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchAttachFiles = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -324,7 +325,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxDateFrom.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxDateFrom.Text
+            tmpStr = comboxDateFrom.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchDateFrom = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -338,7 +339,7 @@ Public Class frmSearchMemo
             tmpStr = tmpStr & comboxDateTo.Items(i).ToString & ","
         Next
         If tmpStr = "" Then
-            tmpStr = comboxDateTo.Text
+            tmpStr = comboxDateTo.Text & ","
         End If
         If tmpStr <> "" Then
             SettingData.MemoSearchDateTo = Mid(tmpStr, 1, tmpStr.Length - 1)
@@ -417,9 +418,9 @@ Public Class frmSearchMemo
         '入力チェック：デート
         MemoSearchDateFrom = Trim(comboxDateFrom.Text)
         If MemoSearchDateFrom <> "" Then
-            ' Dates must be YYYYMMDD: 8 characters, year 1949 or later, month 01 to 12 and day 01
-            ' to 31. The first failing part moves focus back to its box.
-            If MemoSearchDateFrom.Length <> 8 Then
+            ' Dates must be YYYYMMDD: 8 digits, year 1949 or later, month 01 to 12 and a day of
+            ' that month. The first failing part moves focus back to its box.
+            If Not MemoSearchDateFrom Like "[0-9][0-9][0-9][0-9][0-9][0-9][0-9][0-9]" Then
                 MsgBox("時刻は、8文字で入力してください！", MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateFrom.Focus()
                 Exit Sub
@@ -442,8 +443,8 @@ Public Class frmSearchMemo
             End If
 
             refDay = CInt(Mid(MemoSearchDateFrom, 7, 2))
-            If refDay < 1 Or refDay > 31 Then
-                MsgBox("日は、01～31 で入力してください！！", _
+            If refDay < 1 Or refDay > Date.DaysInMonth(refYear, refMonth) Then
+                MsgBox("日は、01～" & Date.DaysInMonth(refYear, refMonth) & " で入力してください！！", _
                        MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateFrom.Focus()
                 Exit Sub
@@ -452,7 +453,7 @@ Public Class frmSearchMemo
         End If
         MemoSearchDateTo = Trim(comboxDateTo.Text)
         If MemoSearchDateTo <> "" Then
-            If MemoSearchDateTo.Length <> 8 Then
+            If Not MemoSearchDateTo Like "[0-9][0-9][0-9][0-9][0-9][0-9][0-9][0-9]" Then
                 MsgBox("時刻は、8文字で入力してください！", MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateTo.Focus()
                 Exit Sub
@@ -475,8 +476,8 @@ Public Class frmSearchMemo
             End If
 
             refDay = CInt(Mid(MemoSearchDateTo, 7, 2))
-            If refDay < 1 Or refDay > 31 Then
-                MsgBox("日は、01～31 で入力してください！！", _
+            If refDay < 1 Or refDay > Date.DaysInMonth(refYear, refMonth) Then
+                MsgBox("日は、01～" & Date.DaysInMonth(refYear, refMonth) & " で入力してください！！", _
                        MsgBoxStyle.Exclamation, "時刻フォーマットエラー")
                 comboxDateTo.Focus()
                 Exit Sub
@@ -593,7 +594,7 @@ Public Class frmSearchMemo
                 SettingData.MemoSearchcolHeadWFixed(i) = ResultColHeaders(i).Width
             Next
             '列幅の設定を設定データに保存(動的部分)
-            For i = 3 To 3 + strHeaders.Count - 1
+            For i = 3 To ResultColHeaders.Count - 1
                 '一度書かれた最大数を越えた場合は終わり
                 If i > ResultColHeaders.Count - 1 Then
                     Exit For
@@ -1042,9 +1043,7 @@ Exit_Proc:
             '添付ファイル名検索
             If SearchAttachFiles <> "" Then
                 tmpArryHead = Split(SearchAttachFiles, "|")
-                ' With no zip and no earlier hit, the item is neither added nor dropped here, so a
-                ' later date condition can still add it. With an earlier hit, the missing zip
-                ' rejects the item.
+                ' With no zip the item is dropped; with an earlier hit, its entry is taken back too.
                 If File.Exists(SettingData.DataFolder & "\" & _
                                searchLV.Items(i).SubItems(5).Text & ".zip") Then
 
@@ -1088,6 +1087,7 @@ Exit_Proc:
                     End If
                 Else
                     If bHitFirst = False Then
+                        GoTo NEXT_ITEM
                     Else
                         If ResultCount > 0 Then
                             ResultCount -= 1
@@ -1252,6 +1252,7 @@ Exit_Proc:
 NEXT_ITEM:
 
         Next
+        rtext.Dispose()
 
     End Sub
 
