@@ -541,6 +541,8 @@ Public Module Module1
             If i > 0 AndAlso i + 1 <= sRet.Length AndAlso Mid(sRet, i + 1, 1) = " " Then
                 sRet = Mid(sRet, 1, i - 1) & Mid(sRet, i + 1)
                 i -= 1
+            ElseIf i > 0 Then
+                i += 1
             Else
                 Exit While
             End If

@@ -70,6 +70,8 @@ Public Class SearchMemoTests
             f.comboxTitleAndOr.SelectedItem = "AND"
             Search(f, "会議　 メモ", "")
             Assert.Equal({"会議メモ/仕事:会議 重要/2/2"}, Rows(f))
+            Search(f, "会 議  メモ", "")
+            Assert.Equal({"会議メモ/仕事:会議 重要/3/3"}, Rows(f))
 
             ' Title and body together: each memo must meet both, counts per column and the total.
             Search(f, "会議", "予算")
