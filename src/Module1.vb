@@ -644,7 +644,7 @@ Public Module Module1
 
         Catch ex As Exception
             MsgBox("Zipファイル追加エラー：" & Err.Description)
-            ZipFile.Close()
+            If ZipFile IsNot Nothing Then ZipFile.Close()
             Return {"AddCompZip Error:" & Err.Description & " on " & sFname}
         End Try
 
@@ -831,7 +831,7 @@ Public Module Module1
             fs.Close()
         Catch ex As Exception
             MsgBox("Zipファイル追加エラー：" & Err.Description)
-            arrFiles = Split(Mid(s, 1, s.Length - 1), "|")
+            arrFiles = Split(Mid(s, 1, Math.Max(s.Length - 1, 0)), "|")
             fz.Close()
             fs.Close()
             Return arrFiles

@@ -521,6 +521,12 @@ Public Class EditorTests
             Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
             Assert.False(File.Exists(zip))
             Assert.False(ed.lvAttachFiles.Visible)
+            ' A damaged zip is reported, not thrown.
+            File.WriteAllText(zip, "x")
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() Drop(ed.StatusStrip1, files(0)))
+            Assert.StartsWith("AddCompZip Error:", Messages.Last())
+            File.Delete(zip)
             ed.Close()
         Finally
             SettingData.License.Level = 0
