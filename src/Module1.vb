@@ -858,6 +858,10 @@ Public Module Module1
             Exit Sub
         End If
 
+        If Not Directory.Exists(sPath) Then
+            Directory.CreateDirectory(sPath)
+        End If
+
         extFiles(0) = lvAttached.SelectedItems(0).Text
 
         extCompZip(sPath, extFiles, zipFilePath & ".zip")

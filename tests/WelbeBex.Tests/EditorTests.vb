@@ -500,7 +500,8 @@ Public Class EditorTests
 
             ed.lvAttachFiles.Items(0).Selected = True
             Dim saved As String = Path.Combine(folder, "saved.txt")
-            AnsweringDialog(FileAnswer(saved), Sub() ed.menuSaveAttachedFile.PerformClick())
+            Directory.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp"), True) ' save-as makes the temporary folder again
+            AnsweringDialog(FileAnswer(saved), Sub() Answering(DialogResult.OK, Sub() ed.menuSaveAttachedFile.PerformClick()))
             Assert.Equal("a.txt", File.ReadAllText(saved))
             ' Opening extracts the file and hands it to the desktop's opener.
             File.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt"))
