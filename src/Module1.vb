@@ -475,9 +475,9 @@ Public Module Module1
 
             data = FileReader.ReadLine()
 
-            datas = Split(data, "=")
+            datas = Split(data, "=", 2)
 
-            If datas(0) = sName Then
+            If datas(0) = sName AndAlso datas.Length > 1 Then
                 SearchInfo = datas(1)
                 Exit While
             End If
@@ -745,6 +745,7 @@ Public Module Module1
                     Catch ex As Exception
                         MsgBox("Zipファイル解凍エラー：" & Err.Description)
                         strm.Close()
+                        zf.Close()
                         Return False
                     End Try
                 End If
@@ -1097,18 +1098,21 @@ Public Module Module1
 
         Dim buffer(1023) As Byte
         Dim iLen As Integer
-        Do
-            iLen = csDecyrpted.Read(buffer, 0, buffer.Length)
-            If iLen = 0 Then
-                Exit Do
-            End If
-            fsDestination.Write(buffer, 0, iLen)
-        Loop
+        Try
+            Do
+                iLen = csDecyrpted.Read(buffer, 0, buffer.Length)
+                If iLen = 0 Then
+                    Exit Do
+                End If
+                fsDestination.Write(buffer, 0, iLen)
+            Loop
 
-        fsDestination.Close()
-        csDecyrpted.Close()
-        decryptor.Dispose()
-        fsEncrypted.Close()
+        Finally
+            fsDestination.Close()
+            csDecyrpted.Close()
+            decryptor.Dispose()
+            fsEncrypted.Close()
+        End Try
 
     End Sub
 
