@@ -475,9 +475,9 @@ Public Module Module1
 
             data = FileReader.ReadLine()
 
-            datas = Split(data, "=")
+            datas = Split(data, "=", 2)
 
-            If datas(0) = sName Then
+            If datas(0) = sName AndAlso datas.Length > 1 Then
                 SearchInfo = datas(1)
                 Exit While
             End If
@@ -541,6 +541,8 @@ Public Module Module1
             If i > 0 AndAlso i + 1 <= sRet.Length AndAlso Mid(sRet, i + 1, 1) = " " Then
                 sRet = Mid(sRet, 1, i - 1) & Mid(sRet, i + 1)
                 i -= 1
+            ElseIf i > 0 Then
+                i += 1
             Else
                 Exit While
             End If
@@ -642,7 +644,7 @@ Public Module Module1
 
         Catch ex As Exception
             MsgBox("Zipファイル追加エラー：" & Err.Description)
-            ZipFile.Close()
+            If ZipFile IsNot Nothing Then ZipFile.Close()
             Return {"AddCompZip Error:" & Err.Description & " on " & sFname}
         End Try
 
@@ -743,6 +745,7 @@ Public Module Module1
                     Catch ex As Exception
                         MsgBox("Zipファイル解凍エラー：" & Err.Description)
                         strm.Close()
+                        zf.Close()
                         Return False
                     End Try
                 End If
@@ -829,7 +832,7 @@ Public Module Module1
             fs.Close()
         Catch ex As Exception
             MsgBox("Zipファイル追加エラー：" & Err.Description)
-            arrFiles = Split(Mid(s, 1, s.Length - 1), "|")
+            arrFiles = Split(Mid(s, 1, Math.Max(s.Length - 1, 0)), "|")
             fz.Close()
             fs.Close()
             Return arrFiles
@@ -854,6 +857,10 @@ Public Module Module1
         ElseIf lvAttached.SelectedItems.Count > 1 Then
             MsgBox("名前を付けて保存したい添付ファイルは１個、選択してください！")
             Exit Sub
+        End If
+
+        If Not Directory.Exists(sPath) Then
+            Directory.CreateDirectory(sPath)
         End If
 
         extFiles(0) = lvAttached.SelectedItems(0).Text
@@ -1091,18 +1098,21 @@ Public Module Module1
 
         Dim buffer(1023) As Byte
         Dim iLen As Integer
-        Do
-            iLen = csDecyrpted.Read(buffer, 0, buffer.Length)
-            If iLen = 0 Then
-                Exit Do
-            End If
-            fsDestination.Write(buffer, 0, iLen)
-        Loop
+        Try
+            Do
+                iLen = csDecyrpted.Read(buffer, 0, buffer.Length)
+                If iLen = 0 Then
+                    Exit Do
+                End If
+                fsDestination.Write(buffer, 0, iLen)
+            Loop
 
-        fsDestination.Close()
-        csDecyrpted.Close()
-        decryptor.Dispose()
-        fsEncrypted.Close()
+        Finally
+            fsDestination.Close()
+            csDecyrpted.Close()
+            decryptor.Dispose()
+            fsEncrypted.Close()
+        End Try
 
     End Sub
 

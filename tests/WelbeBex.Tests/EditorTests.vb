@@ -511,7 +511,8 @@ Public Class EditorTests
 
             ed.lvAttachFiles.Items(0).Selected = True
             Dim saved As String = Path.Combine(folder, "saved.txt")
-            AnsweringDialog(FileAnswer(saved), Sub() ed.menuSaveAttachedFile.PerformClick())
+            Directory.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp"), True) ' save-as makes the temporary folder again
+            AnsweringDialog(FileAnswer(saved), Sub() Answering(DialogResult.OK, Sub() ed.menuSaveAttachedFile.PerformClick()))
             Assert.Equal("a.txt", File.ReadAllText(saved))
             ' Opening extracts the file and hands it to the desktop's opener.
             File.Delete(Path.Combine(Path.GetTempPath(), "MemoTmp", "a.txt"))
@@ -532,6 +533,12 @@ Public Class EditorTests
             Answering(DialogResult.OK, Sub() ed.menuDelAttachedFile.PerformClick())
             Assert.False(File.Exists(zip))
             Assert.False(ed.lvAttachFiles.Visible)
+            ' A damaged zip is reported, not thrown.
+            File.WriteAllText(zip, "x")
+            Messages.Clear()
+            Answering(DialogResult.OK, Sub() Drop(ed.StatusStrip1, files(0)))
+            Assert.StartsWith("AddCompZip Error:", Messages.Last())
+            File.Delete(zip)
             ed.Close()
         Finally
             SettingData.License.Level = 0
