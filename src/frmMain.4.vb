@@ -467,6 +467,9 @@ Partial Public Class frmMain
             If (System.Windows.Forms.Control.ModifierKeys And Keys.Control) = Keys.Control Then
                 DropEffects = DragDropEffects.Copy
                 srcLV.DoDragDrop(moveData, DragDropEffects.Copy)
+                ' A drop inside a list (listViews_DragDrop) has set inListView, which would keep
+                ' listViews_Click from showing the memos clicked afterwards.
+                inListView = False
             Else
                 DropEffects = DragDropEffects.Move
                 srcLV.DoDragDrop(moveData, DragDropEffects.Move)

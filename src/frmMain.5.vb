@@ -100,7 +100,8 @@ Partial Public Class frmMain
                                 a = MsgBox("既に同じ名前のファイルがあります！ 上書きしてもいいですか？" & vbCrLf & vbCrLf & _
                                            "上書き: OKをクリック" & vbCrLf & _
                                            "キャンセル： キャンセルをクリック", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, "ファイル転送エラー")
-                                If a = MsgBoxResult.Cancel Then Exit Sub
+                                ' The item added above goes again, as no file is copied for it.
+                                If a = MsgBoxResult.Cancel Then Lvitem.Remove() : Exit Sub
                             End If
                             ' The source folder comes from the selected tab, not from field 5. The
                             ' selected tab is the drag origin, since a drop on it is rejected
@@ -121,6 +122,7 @@ Partial Public Class frmMain
                                 End If
                             Catch
                                 MsgBox("ファイルのコピーが出来ません！", MsgBoxStyle.Critical, "ファイルコピーエラー")
+                                Lvitem.Remove()
                                 doneDragDrop = False
                                 Exit Sub
                             End Try

@@ -257,7 +257,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub DroppingAMemoOnATabMovesItAndCtrlCopiesIt()
-        Dim folder As String = NewDataFolder("仕事\会議|a", "仕事\予定|b", "趣味")
+        Dim folder As String = NewDataFolder("仕事\会議|a", "仕事\予定|b", "趣味\写し|c", "仕事\連絡|d")
+        File.Copy(MemoFile(folder, "趣味", 3, ".dmt"), MemoFile(folder, "仕事", 3, ".dmt")) ' 報告, whose file name 写し has too
+        File.WriteAllLines(MemoFile(folder, "仕事", 3, ".set"), {"Title=報告", "Tags="})
         Dim main As frmMain = Start(folder)
         Try
             Dim source As ListView = Lv(main, "仕事")
@@ -266,6 +268,27 @@ Public Class MainWindowTests
             Dim target As TabPage = main.TabConMain.TabPages.Cast(Of TabPage).Single(Function(t) t.Text = "趣味")
             Dim r As Rectangle = main.TabConMain.GetTabRect(main.TabConMain.TabPages.IndexOf(target))
             Dim pt As Point = main.TabConMain.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+            ' a memo dragged with Ctrl held and dropped inside its own list (X pointer): the memos clicked next are shown
+            Dim p0 As Point = source.PointToScreen(Item(source, "報告").Bounds.Location + New Size(20, 4))
+            Dim p1 As Point = source.PointToScreen(Item(source, "予定").Bounds.Location + New Size(20, 12))
+            Dim xdo As Process = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 keydown ctrl sleep 0.2 mousedown 1 sleep 0.3 mousemove {0} {2} sleep 0.3 mousemove {0} {3} sleep 0.3 mousemove {0} {4} sleep 0.5 mouseup 1 sleep 0.3 keyup ctrl", p0.X, p0.Y, p0.Y + 8, p1.Y - 8, p1.Y)) With {.UseShellExecute = False})
+            Do Until xdo.HasExited
+                Pump(50)
+            Loop
+            Pump(300)
+            For Each title As String In {"報告", "予定"}
+                SelectOnly(Item(source, title))
+                Assert.Equal("タイトル：" & title, main.lblTitle.Text)
+            Next
+            ' the overwrite of a file of the same name cancelled, and a file that cannot be copied: no item is left in the target
+            File.Delete(MemoFile(folder, "仕事", 4, ".dmt"))
+            Messages.Clear()
+            For Each title As String In {"報告", "連絡"}
+                Dim payload As String = String.Join("|", Item(source, title).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                Answering(If(title = "報告", DialogResult.Cancel, DialogResult.OK), Sub() Raise(main.TabConMain, "OnDragDrop", New DragEventArgs(New DataObject(payload), 0, pt.X, pt.Y, DragDropEffects.All, DragDropEffects.Move)))
+            Next
+            Assert.Equal({"既に同じ名前のファイルがあります！", "ファイルのコピーが出来ません！"}, Messages.Select(Function(m) m.Split(" "c)(0)))
+            Assert.Equal({"写し"}, Titles(Lv(main, "趣味")))
             Messages.Clear()
             For Each title As String In {"予定", "会議"}
                 main.TabConMain.SelectedTab = source.Parent
