@@ -227,6 +227,8 @@ Partial Public Class frmMain
             ' an exception.
             My.Computer.FileSystem.MoveDirectory(SettingData.DataFolder & "\" & Tab, SettingData.DataFolder & "\" & frm.Categ, _
                                       FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+            ' After a cancel there is no folder of the new name, and the category keeps its old one.
+            If Not Directory.Exists(SettingData.DataFolder & "\" & NewTab) Then frm.Dispose() : Exit Sub
             TabConMain.SelectedTab.Text = frm.Categ
             For i = 0 To listViews.Count - 1
                 If listViews(i).Name = "lv" & Tab Then
