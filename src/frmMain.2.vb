@@ -270,7 +270,7 @@ Partial Public Class frmMain
             Dim bc As SolidBrush
             ' The selected tab uses the colours kept in settings as ARGB integers. Every other tab
             ' is black text on light gray.
-            If e.State = DrawItemState.Selected Then
+            If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 fc = New SolidBrush(Color.FromArgb(SettingData.SelectTabTextColor))
                 bc = New SolidBrush(Color.FromArgb(SettingData.SelectTabBackColor))
             Else
@@ -294,6 +294,8 @@ Partial Public Class frmMain
                                 fc, _
                                 tbArea, _
                                 strFrmt)
+            strFrmt.Dispose()
+            If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then fc.Dispose() : bc.Dispose()
         Catch
 
         End Try

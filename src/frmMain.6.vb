@@ -304,6 +304,7 @@ Partial Public Class frmMain
 
         myGraphics = CreateGraphics()
         Dim myArea As SizeF = myGraphics.MeasureString(str, myFont)
+        myGraphics.Dispose()
         Dim w, h As Integer
 
         StringArea = myArea
