@@ -100,7 +100,8 @@ Partial Public Class frmMain
                                 a = MsgBox("既に同じ名前のファイルがあります！ 上書きしてもいいですか？" & vbCrLf & vbCrLf & _
                                            "上書き: OKをクリック" & vbCrLf & _
                                            "キャンセル： キャンセルをクリック", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, "ファイル転送エラー")
-                                If a = MsgBoxResult.Cancel Then Exit Sub
+                                ' The item added above goes again, as no file is copied for it.
+                                If a = MsgBoxResult.Cancel Then Lvitem.Remove() : Exit Sub
                             End If
                             ' The source folder comes from the selected tab, not from field 5. The
                             ' selected tab is the drag origin, since a drop on it is rejected
@@ -121,6 +122,7 @@ Partial Public Class frmMain
                                 End If
                             Catch
                                 MsgBox("ファイルのコピーが出来ません！", MsgBoxStyle.Critical, "ファイルコピーエラー")
+                                Lvitem.Remove()
                                 doneDragDrop = False
                                 Exit Sub
                             End Try
@@ -225,6 +227,8 @@ Partial Public Class frmMain
             ' an exception.
             My.Computer.FileSystem.MoveDirectory(SettingData.DataFolder & "\" & Tab, SettingData.DataFolder & "\" & frm.Categ, _
                                       FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+            ' After a cancel there is no folder of the new name, and the category keeps its old one.
+            If Not Directory.Exists(SettingData.DataFolder & "\" & NewTab) Then frm.Dispose() : Exit Sub
             TabConMain.SelectedTab.Text = frm.Categ
             For i = 0 To listViews.Count - 1
                 If listViews(i).Name = "lv" & Tab Then
