@@ -1,9 +1,6 @@
 Imports System.Windows.Forms
 
 Public Class frmOption
-    ''' <summary>
-    ''' True only after OK. Cancel sets it False.
-    ''' </summary>
     Public done As Boolean
 
     Private Sub frmOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -14,20 +11,17 @@ Public Class frmOption
         cboxTabToSpace.Checked = SettingData.IndentSpace
         tboxTabNum.Text = CStr(SettingData.IndentTabNum)
 
-        ' A stored name not among the three items leaves nothing selected.
         comboxEncIn.SelectedItem = SettingData.EncNameIn
         comboxEncOut.SelectedItem = SettingData.EncNameOut
 
         cboxAutoPos.Checked = SettingData.MemoOptLastPos
         cboxFold.Checked = SettingData.MemoOptFold
 
-        ' Colours are kept as ARGB integers and written back with ToArgb on OK.
         btnMemoBackColor.BackColor = Color.FromArgb(SettingData.MemoOptBackColor)
         btnTabBackColor.BackColor = Color.FromArgb(SettingData.SelectTabBackColor)
         btnTabTextColor.ForeColor = Color.FromArgb(SettingData.SelectTabTextColor)
         cboxOpenLastMemo.Checked = SettingData.OpenLastMemo
 
-        ' The disabled controls still hold the loaded values, so OK writes them back unchanged.
         If SettingData.License.Level = 0 Then
             cboxStartPass.Enabled = False
             btnSetStartPass.Enabled = False
@@ -36,8 +30,6 @@ Public Class frmOption
             comboxEncOut.Enabled = False
         End If
 
-        ' An unmatched stored value leaves no item selected, and OK then stores whatever
-        ' SelectedItem holds.
         Select Case SettingData.MemoListView
             Case "大きなアイコン"
                 comboxLVView.SelectedItem = "大きなアイコン"
@@ -57,8 +49,6 @@ Public Class frmOption
         For Each strTemp In arrAuto
             tboxAutoInsertTemp.Text &= strTemp & ControlChars.CrLf
         Next
-        ' Each stored piece gets a CrLf appended, so the last two characters are trimmed. For
-        ' example "a$$b" builds "a" CrLf "b" CrLf, which is cut to "a" CrLf "b".
         tboxAutoInsertTemp.Text = Mid(tboxAutoInsertTemp.Text, 1, tboxAutoInsertTemp.Text.Length - 2)
 
         arrAuto = Split(SettingData.MemoOptTemplate1, "$$")
@@ -88,15 +78,11 @@ Public Class frmOption
         comboxDateFormat.Items.Add("11: " & Format(Now, DateFormat(10)))
         comboxDateFormat.Items.Add("12: " & Format(Now, DateFormat(11)))
         comboxDateFormat.Items.Add("13: " & Format(Now, DateFormat(12)))
-        ' The stored number must be 0 to 12 to match the thirteen items.
         comboxDateFormat.SelectedIndex = SettingData.MemoOptDateFormatNum
 
-        ' DrawItem is raised only in an owner-draw mode.
         TabCon1.DrawMode = TabDrawMode.OwnerDrawFixed
         AddHandler TabCon1.DrawItem, AddressOf TabCon1_DrawItem
 
-        ' This runs after the other controls are set. Checking the box raises CheckedChanged,
-        ' which prompts for a password when none is stored.
         If SettingData.bStartPass = True Then
             cboxStartPass.Checked = True
         Else
@@ -112,8 +98,6 @@ Public Class frmOption
         Dim br1, br2 As SolidBrush
         Dim myRec As RectangleF
 
-        ' Only the exact Selected state gets the chosen colours. Any other state, including
-        ' Selected combined with other flags, draws black on light gray.
         If e.State = DrawItemState.Selected Then
             br1 = New SolidBrush(btnTabTextColor.ForeColor)
             br2 = New SolidBrush(btnTabBackColor.BackColor)
@@ -194,9 +178,6 @@ Public Class frmOption
         SettingData.MemoOptFold = cboxFold.Checked
 
         iPos = InStr(comboxDateFormat.Text, ":")
-        ' This reads the item number back from the "N: " prefix added in Load. For "3: ..." iPos
-        ' is 2, Mid gives "3", and the stored index is 2. An item must be selected, because an
-        ' empty Text gives iPos 0 and a negative Mid length.
         SettingData.MemoOptDateFormatNum = CInt(Mid(comboxDateFormat.Text, 1, iPos - 1) - 1)
 
         SettingData.OpenLastMemo = cboxOpenLastMemo.Checked
@@ -210,8 +191,6 @@ Public Class frmOption
         Do
             iPos = InStr(sName, ControlChars.CrLf)
             If iPos <= 0 Then Exit Do
-            ' This reverses the load step: each line break is stored as "$$". A literal "$$" typed
-            ' into a template therefore comes back as a line break on the next load.
             sName = Mid(sName, 1, iPos - 1) & "$$" & Mid(sName, iPos + ControlChars.CrLf.Length)
         Loop
         SettingData.MemoAutoTemplate = sName
@@ -245,9 +224,7 @@ Public Class frmOption
     End Sub
 
     ''' <summary>
-    ''' Normalises line breaks to CrLf. It splits on LF and strips any CR left in each piece, so "a"
-    ''' LF "b" CR LF "c" becomes "a" CrLf "b" CrLf "c". A lone CR is removed rather than kept as a
-    ''' break.
+    ''' Normalises line breaks to CrLf.
     ''' </summary>
     Private Function FormingText(ByVal str As String) As String
         Dim iPos, i As Integer
@@ -257,7 +234,6 @@ Public Class frmOption
 
         strTemp = str
 
-        ' Returning early keeps the final Mid from getting a length of -2.
         If strTemp = "" Then
             Return strTemp
         End If
@@ -302,9 +278,6 @@ Public Class frmOption
         End If
     End Sub
 
-    ''' <summary>
-    ''' This fires on both check and uncheck, and asks for a start password whenever none is stored.
-    ''' </summary>
     Private Sub cboxStartPass_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboxStartPass.CheckedChanged
         If SettingData.StartPass = "" Then
             SetKey("StartPass")
@@ -317,10 +290,6 @@ Public Class frmOption
         End If
     End Sub
 
-    ''' <summary>
-    ''' The new key is written to SettingData at once, not on OK, so pressing Cancel on this form
-    ''' does not undo it.
-    ''' </summary>
     Private Sub SetKey(ByVal keyType As String)
         Dim dlg As New frmEncryptMemo
         dlg.KeyType = keyType
