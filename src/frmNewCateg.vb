@@ -47,15 +47,13 @@ Public Class frmNewCateg
             Exit Sub
         End If
 
-        ' A name of half- or full-width spaces alone.
         If tboxCateg.Text.Trim(" "c, "　"c) = "" Then
             MsgBox("スペースだけの名前は入力できません！", MsgBoxStyle.Exclamation)
             tboxCateg.Focus()
             Exit Sub
         End If
 
-        ' Match against existing tabs, ignoring case as Windows' file names do. In rename mode an
-        ' unchanged name matches its own tab and is refused.
+        ' Match against existing tabs, ignoring case as Windows' file names do.
         For i = 0 To frmMain.TabConMain.TabPages.Count - 1
             If String.Equals(tboxCateg.Text, frmMain.TabConMain.TabPages(i).Text, StringComparison.OrdinalIgnoreCase) Then
                 MsgBox("この分類名は、既に存在しています！" & vbCrLf & "違う名前を入力してください。", MsgBoxStyle.Exclamation)
