@@ -1,6 +1,3 @@
-''' <summary>
-''' The borderless layout and logo picture come from InitializeComponent in the designer file.
-''' </summary>
 Public NotInheritable Class SplashScreen1
 
     Private Sub SplashScreen1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
