@@ -1256,7 +1256,7 @@ Public Module Module1
             Return False
         End If
     End Function
-    Public Class MyCompNameDes2
+    Public Class MyCompNameAsc2
         Implements System.Collections.IComparer
         Private _column As Integer
         'ソートする列番号を指定できるようにする
@@ -1272,7 +1272,7 @@ Public Module Module1
         End Function
     End Class
 
-    Public Class MyCompNameAsc2
+    Public Class MyCompNameDes2
         Implements System.Collections.IComparer
 
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare

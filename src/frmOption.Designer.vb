@@ -59,7 +59,7 @@ Partial Class frmOption
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
-        Me.ｔｐCustomize = New System.Windows.Forms.TabPage
+        Me.tpCustomize = New System.Windows.Forms.TabPage
         Me.btnMemoBackColor = New System.Windows.Forms.Button
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.btnTabTextColor = New System.Windows.Forms.Button
@@ -74,7 +74,7 @@ Partial Class frmOption
         Me.tpSecurity.SuspendLayout()
         Me.tpTemplate1.SuspendLayout()
         Me.tpEncode.SuspendLayout()
-        Me.ｔｐCustomize.SuspendLayout()
+        Me.tpCustomize.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.TabCon1.SuspendLayout()
         Me.SuspendLayout()
@@ -105,7 +105,7 @@ Partial Class frmOption
         Me.TabControl1.Controls.Add(Me.tpSecurity)
         Me.TabControl1.Controls.Add(Me.tpTemplate1)
         Me.TabControl1.Controls.Add(Me.tpEncode)
-        Me.TabControl1.Controls.Add(Me.ｔｐCustomize)
+        Me.TabControl1.Controls.Add(Me.tpCustomize)
         Me.TabControl1.Location = New System.Drawing.Point(3, 8)
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.SelectedIndex = 0
@@ -465,16 +465,16 @@ Partial Class frmOption
         Me.Label3.TabIndex = 1
         Me.Label3.Text = "現在のエンコード"
         '
-        'ｔｐCustomize
+        'tpCustomize
         '
-        Me.ｔｐCustomize.Controls.Add(Me.btnMemoBackColor)
-        Me.ｔｐCustomize.Controls.Add(Me.GroupBox1)
-        Me.ｔｐCustomize.Location = New System.Drawing.Point(4, 22)
-        Me.ｔｐCustomize.Name = "ｔｐCustomize"
-        Me.ｔｐCustomize.Size = New System.Drawing.Size(396, 254)
-        Me.ｔｐCustomize.TabIndex = 6
-        Me.ｔｐCustomize.Text = "カスタマイズ"
-        Me.ｔｐCustomize.UseVisualStyleBackColor = True
+        Me.tpCustomize.Controls.Add(Me.btnMemoBackColor)
+        Me.tpCustomize.Controls.Add(Me.GroupBox1)
+        Me.tpCustomize.Location = New System.Drawing.Point(4, 22)
+        Me.tpCustomize.Name = "tpCustomize"
+        Me.tpCustomize.Size = New System.Drawing.Size(396, 254)
+        Me.tpCustomize.TabIndex = 6
+        Me.tpCustomize.Text = "カスタマイズ"
+        Me.tpCustomize.UseVisualStyleBackColor = True
         '
         'btnMemoBackColor
         '
@@ -574,7 +574,7 @@ Partial Class frmOption
         Me.tpTemplate1.PerformLayout()
         Me.tpEncode.ResumeLayout(False)
         Me.tpEncode.PerformLayout()
-        Me.ｔｐCustomize.ResumeLayout(False)
+        Me.tpCustomize.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
         Me.TabCon1.ResumeLayout(False)
         Me.ResumeLayout(False)
@@ -616,7 +616,7 @@ Partial Class frmOption
     Friend WithEvents cboxStartPass As System.Windows.Forms.CheckBox
     Friend WithEvents btnSetStartPass As System.Windows.Forms.Button
     Friend WithEvents lblSecMess As System.Windows.Forms.Label
-    Friend WithEvents ｔｐCustomize As System.Windows.Forms.TabPage
+    Friend WithEvents tpCustomize As System.Windows.Forms.TabPage
     Friend WithEvents btnTabBackColor As System.Windows.Forms.Button
     Friend WithEvents btnTabTextColor As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
