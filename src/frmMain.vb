@@ -31,31 +31,16 @@ Partial Public Class frmMain
     Friend WithEvents chCreate As System.Windows.Forms.ColumnHeader
     Friend WithEvents ExitTimer As System.Windows.Forms.Timer
 
-    ''' <summary>
-    ''' These arrays are Nothing until code assigns them. Being Public, they can be replaced from
-    ''' outside the form.
-    ''' </summary>
     Public tabPages() As TabPage
     Public listViews() As ListView
     Public ColumnHeaders() As ColumnHeader
-    ''' <summary>
-    ''' The string fields start as Nothing, not as an empty string. Any test on them has to accept
-    ''' Nothing as well as "".
-    ''' </summary>
     Private memoFileName As String
     Private openFileName As String
     Private saveFileName As String
     Private openFileFolder As String
     Private saveFileFolder As String
     Private Title As String
-    ''' <summary>
-    ''' Starts at -1, which no list item index can equal, so an assigned index can always be told
-    ''' apart from the unset state.
-    ''' </summary>
     Private DragStartIdx As Integer = -1
-    ''' <summary>
-    ''' These flags start False and change only where code sets them.
-    ''' </summary>
     Private MemoEditted As Boolean
     Private WaitForTimerUp As Boolean
     Private frmLoaded As Boolean
@@ -67,15 +52,9 @@ Partial Public Class frmMain
     Private onDragDrop As Boolean
     Private AbortDragDrop As Boolean
     Private doneDragDrop As Boolean
-    ''' <summary>
-    ''' These start as Nothing and stay that way until a drag assigns them.
-    ''' </summary>
     Private SrcDragLV As ListView
     Private SrcDragLVItem As ListViewItem
     Private listViewItemSorter As ListViewItemComparer
-    ''' <summary>
-    ''' With no initializer this starts at 0, which is a real item index, unlike DragStartIdx.
-    ''' </summary>
     Private DesItemIndex As Integer
     Private DesItemAfter As Boolean
     Private DesItemLast As Boolean
@@ -85,10 +64,6 @@ Partial Public Class frmMain
     Private Abort As Boolean
     Private bTimeOut As Boolean
 
-    ''' <summary>
-    ''' InitializeComponent must run before any other code in this constructor. Until it returns,
-    ''' every WithEvents control field is Nothing.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -96,18 +71,11 @@ Partial Public Class frmMain
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally makes the base form release its handle and child controls even when
-        ' disposing the component container throws.
         Try
-            ' When disposing is False the call comes from the finalizer, so the container is left
-            ' alone because its objects may already be finalized. Components is Nothing when no
-            ' non-visual component was placed, hence the check.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
         Finally
-            ' This runs last and exactly once per call, so the form's own cleanup always follows
-            ' the container's.
             MyBase.Dispose(disposing)
         End Try
     End Sub
