@@ -31,8 +31,6 @@ Partial Public Class frmMain
             End
         End If
 
-        ' Gives the last category and title a string value so later comparisons and concatenation
-        ' never see Nothing.
         If SettingData.LastCategory Is Nothing Then SettingData.LastCategory = ""
         If SettingData.LastTitle Is Nothing Then SettingData.LastTitle = ""
 
@@ -72,7 +70,6 @@ Partial Public Class frmMain
         ElseIf Not Directory.Exists(SettingData.DataFolder) Then
             'データフォルダーがない
             MsgBox("下記のデータフォルダが見つかりません！" & vbCrLf & vbCrLf & " " & SettingData.DataFolder, MsgBoxStyle.Exclamation)
-            ' Warns first and then asks for a new folder, because the saved path no longer exists.
             setDataFolder("メモを保存するデータフォルダを指定してください。")
         End If
 
@@ -104,7 +101,6 @@ Partial Public Class frmMain
             Dim fPass As New frmPassword
             fPass.StartPosition = FormStartPosition.CenterScreen
             fPass.ShowDialog()
-            ' On a wrong password the form is closed and Exit Sub skips the rest of the loading.
             If fPass.pass <> SettingData.StartPass Then
                 Abort = True
                 Me.Close()
@@ -171,8 +167,6 @@ Partial Public Class frmMain
         'タイトル表示
         Me.Text = "メモっちゃお - " & SettingData.DataFolder
 
-        ' Reset here so a failure inside GetFiles, before any file is taken, reports an empty name
-        ' rather than a stale one.
         sSetFile = ""
         sMetFile = ""
         'ver 1.4.0 拡張子変更
@@ -218,8 +212,6 @@ Partial Public Class frmMain
         If Directory.Exists(SettingData.DataFolder) Then
             '----> Ver 1.9.7.1
             OnSkipTagChange = True
-            ' The flag is True only while the category tabs and lists are built and is cleared
-            ' right after.
             CreateMemos()
             OnSkipTagChange = False
             '<---- Ver 1.9.7.1
@@ -228,7 +220,6 @@ Partial Public Class frmMain
 
         'メインリッチテキストボックス
         TabConMain.DrawMode = TabDrawMode.OwnerDrawFixed
-        ' DrawItem is only raised while DrawMode is OwnerDrawFixed, which is set just above.
         AddHandler TabConMain.DrawItem, New DrawItemEventHandler(AddressOf Me.TabConMain_DrawItem)
 
         rtboxMain.DetectUrls = True
@@ -245,7 +236,6 @@ Partial Public Class frmMain
         listViewItemSorter.ColumnModes = New WelbeBex.ListViewItemComparer.ComparerMode() {ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.Integer}
 
         FirstTimer.Start()
-        ' Set last, after the lists, handlers and sorter are ready.
         frmLoaded = True
         Exit Sub
     End Sub
@@ -256,7 +246,6 @@ Partial Public Class frmMain
         Try
             'コントロールからTabPageとタブの文字列を取得
             Dim tc As TabControl = CType(sender, TabControl)
-            ' e.Index is the index of the tab being painted.
             Dim sTabName As String = tc.TabPages(e.Index).Text
 
             'TabItemのBounds
@@ -375,7 +364,6 @@ Partial Public Class frmMain
         isl.IconLocation = Application.ExecutablePath & ",0"
         isl.Save()
 
-        ' Releases the COM reference to the shortcut object once it is saved.
         If IsComObject(isl) Then ReleaseComObject(isl)
 
     End Sub
@@ -433,7 +421,6 @@ Partial Public Class frmMain
 
             Else
 
-                ' Returning here also skips the temp folder cleanup below.
                 If SettingData.DataFolder Is Nothing Then
                     Exit Sub
                 End If
