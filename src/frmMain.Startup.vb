@@ -375,9 +375,9 @@ Partial Public Class frmMain
     Private Sub FirstTask()
         Dim i As Integer, j As Integer
         Dim bOpened As Boolean
-        Dim Path As String
+        Dim sTags As String
         Dim iPos As Integer
-        Dim Title As String
+        Dim sFileName As String
 
         Try
             '最後のメモを開く場合
@@ -402,13 +402,13 @@ Partial Public Class frmMain
                                 ' InStr is 1-based and Mid starts after the first ":", so
                                 ' "abc:def" gives "def". With no ":", InStr gives 0 and the whole
                                 ' text is kept.
-                                Path = listViews(i).Items(j).SubItems(1).Text
-                                iPos = InStr(Path, ":")
-                                Path = Mid(Path, iPos + 1)
-                                ' The sixth column holds the text passed to OpenMemo as the title.
-                                Title = listViews(i).Items(j).SubItems(5).Text
+                                sTags = listViews(i).Items(j).SubItems(1).Text
+                                iPos = InStr(sTags, ":")
+                                sTags = Mid(sTags, iPos + 1)
+                                ' The sixth column holds the memo's file name, "category\name".
+                                sFileName = listViews(i).Items(j).SubItems(5).Text
 
-                                OpenMemo(listViews(i), SettingData.LastCategory, SettingData.LastTitle, Path, Title)
+                                OpenMemo(listViews(i), SettingData.LastCategory, SettingData.LastTitle, sTags, sFileName)
                                 bOpened = True
                                 Exit For
                             End If
