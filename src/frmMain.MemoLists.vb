@@ -65,7 +65,7 @@ Partial Public Class frmMain
         'タブオーダーに従ってメモ作成
         'データフォルダー内のフォルダー(分類)ごとにタブページとListviewを作成
         Dim Cdir As DirectoryInfo
-        Dim [Cdate] As DirectoryInfo
+        Dim dataDir As DirectoryInfo
         Dim dat As FileInfo             'Category SubItems
         Dim dats() As FileInfo          '
         Dim Cdirs() As DirectoryInfo
@@ -75,14 +75,14 @@ Partial Public Class frmMain
         'Category=Tabページ(タブタイトル)
         'タブページ消去
         TabConMain.TabPages.Clear()
-        [Cdate] = New DirectoryInfo(SettingData.DataFolder)
-        Cdirs = [Cdate].GetDirectories 'sort by alpha char-order
+        dataDir = New DirectoryInfo(SettingData.DataFolder)
+        Cdirs = dataDir.GetDirectories 'sort by alpha char-order
         ' With no subfolders at all, one default category folder is created so there is always at
         ' least one tab.
         If Cdirs.Length = 0 Then
             '..初回動作は、''分類１''等を作成（仮）
             Directory.CreateDirectory(SettingData.DataFolder & "\" & "分類１")
-            Cdirs = [Cdate].GetDirectories() 'sort by alpha char-order
+            Cdirs = dataDir.GetDirectories() 'sort by alpha char-order
         End If
         Dim titles As String
         ' This MemoOrders is built from the folders on disk. If MemoOrders.set exists, setOrders
@@ -423,7 +423,7 @@ getOut:
     ''' </summary>
     Private Sub setOrders()
         ':: listviewに設定順序を適用する
-        Dim springs(), ln() As String
+        Dim keyValue(), ln() As String
         Dim r As StreamReader = Nothing
         Dim i, j As Integer
         If Not File.Exists(SettingData.DataFolder & "\MemoOrders.set") Then
@@ -438,11 +438,11 @@ getOut:
         Do
             ' At end of file ReadLine returns Nothing, and Split then yields a single empty field.
             ' That field ends the loop, so a blank line in the middle also stops reading.
-            springs = Split(r.ReadLine, "=")
-            If springs(0) = "" Then Exit Do '.. fix error for out of index 
-            Select Case springs(0)
+            keyValue = Split(r.ReadLine, "=")
+            If keyValue(0) = "" Then Exit Do '.. fix error for out of index 
+            Select Case keyValue(0)
                 Case "TabOrder"
-                    ln = Split(springs(1), ",")
+                    ln = Split(keyValue(1), ",")
                     ' MemoOrders is resized to the saved tab count. TabOrder must come before the
                     ' MemoOrder and SelIndex lines, because those look tabs up by name here.
                     ReDim MemoOrders(ln.Length - 1)
@@ -454,9 +454,9 @@ getOut:
                 Case "MemoOrder"
                     ' The line format is "TabName,title1,title2,...". Names and titles must not
                     ' contain commas.
-                    ln = Split(springs(1), ",")
+                    ln = Split(keyValue(1), ",")
                     '::   setListview
-                    setLVItemOrder(springs(1))  '-- Listviewの並び順を調節
+                    setLVItemOrder(keyValue(1))  '-- Listviewの並び順を調節
                     '
                     '::   set(MemoOrders)
                     '
@@ -474,8 +474,8 @@ getOut:
                     Next i
                 Case "SelIndex"
                     ':: with null value...
-                    Call setMemoSelect(springs(1))
-                    ln = Split(springs(1), ",")
+                    Call setMemoSelect(keyValue(1))
+                    ln = Split(keyValue(1), ",")
                     For i = 0 To MemoOrders.Length - 1
                         If MemoOrders(i).TabName = ln(0) Then
                             ' The format is "TabName,index", where -1 means nothing is selected.
@@ -638,8 +638,8 @@ getOut:
         ' ReDim without Preserve clears every entry, so LVTitle starts empty before titles are
         ' appended.
         ReDim MemoOrders(TabConMain.TabPages.Count - 1)
-        Dim g_fileWidth As Boolean          '列幅を取得済みかどうか
-        Dim linediv, i, c1 As Integer
+        Dim widthsTaken As Boolean          '列幅を取得済みかどうか
+        Dim tabIdx, i, c1 As Integer
         Dim Write_Line As String
         Dim sr As StreamWriter
         Try
@@ -652,17 +652,17 @@ getOut:
         Try
             ':: get and set MemoOrders
             Write_Line = "TabOrder="
-            For linediv = 0 To TabConMain.TabPages.Count - 1
+            For tabIdx = 0 To TabConMain.TabPages.Count - 1
                 'タブページ名を取得
-                MemoOrders(linediv).TabName = TabConMain.TabPages(linediv).Text
+                MemoOrders(tabIdx).TabName = TabConMain.TabPages(tabIdx).Text
                 'タブページに対応するListviewをlistviewsから検索
                 For i = 0 To listViews.Count - 1
-                    If listViews(i).Name = "lv" & TabConMain.TabPages(linediv).Text Then
+                    If listViews(i).Name = "lv" & TabConMain.TabPages(tabIdx).Text Then
 
                         ' Column widths are taken from the first matched ListView only. The same
                         ' widths are used for every view on the next start.
-                        If (g_fileWidth = False) Then
-                            g_fileWidth = True
+                        If (widthsTaken = False) Then
+                            widthsTaken = True
                             For c1 = 0 To colHeaderCount - 1
                                 colHeaderWidths(c1) = listViews(i).Columns(c1).Width
                             Next
@@ -672,42 +672,42 @@ getOut:
                         If listViews(i).Items.Count = 0 Then
                             ' An empty list stores -1 and no titles, and is written as
                             ' "MemoOrder=Tab,".
-                            MemoOrders(linediv).selLvIndex = -1
+                            MemoOrders(tabIdx).selLvIndex = -1
                             Exit For
                         End If
                         '
                         '::: Listview.selectedIndex is null check
                         '::: 選択メモが存在するか? ==> -1 ==>非選択or 項目なし状態
                         If listViews(i).SelectedIndices.Count = 0 Then
-                            MemoOrders(linediv).selLvIndex = -1
+                            MemoOrders(tabIdx).selLvIndex = -1
 
                         Else
 
-                            MemoOrders(linediv).selLvIndex = listViews(i).SelectedIndices(0) 'Listview.Item選択記録
+                            MemoOrders(tabIdx).selLvIndex = listViews(i).SelectedIndices(0) 'Listview.Item選択記録
                         End If
 
                         ':: set listviews titles
                         For c1 = 0 To listViews(i).Items.Count - 1
-                            If MemoOrders(linediv).LVTitle = "" Then
-                                MemoOrders(linediv).LVTitle = listViews(i).Items(c1).Text
+                            If MemoOrders(tabIdx).LVTitle = "" Then
+                                MemoOrders(tabIdx).LVTitle = listViews(i).Items(c1).Text
                             Else
-                                MemoOrders(linediv).LVTitle &= "," & listViews(i).Items(c1).Text
+                                MemoOrders(tabIdx).LVTitle &= "," & listViews(i).Items(c1).Text
                             End If
                         Next c1
                         '
                         Exit For
                     End If
                 Next
-                Write_Line &= TabConMain.TabPages(linediv).Text & ","
+                Write_Line &= TabConMain.TabPages(tabIdx).Text & ","
             Next
             ' This drops the trailing comma of the tab list.
             sr.WriteLine(Mid(Write_Line, 1, Write_Line.Length - 1))
-            For linediv = 0 To MemoOrders.Length - 1
+            For tabIdx = 0 To MemoOrders.Length - 1
                 Try
                     ' Tab names and titles are joined with commas, so a comma inside either one
                     ' splits into extra entries when read back.
-                    sr.WriteLine("MemoOrder=" & MemoOrders(linediv).TabName & "," & MemoOrders(linediv).LVTitle)
-                    sr.WriteLine("SelIndex=" & MemoOrders(linediv).TabName & "," & MemoOrders(linediv).selLvIndex)
+                    sr.WriteLine("MemoOrder=" & MemoOrders(tabIdx).TabName & "," & MemoOrders(tabIdx).LVTitle)
+                    sr.WriteLine("SelIndex=" & MemoOrders(tabIdx).TabName & "," & MemoOrders(tabIdx).selLvIndex)
                 Catch
                     MsgBox("saveMemoOrders error:" & Err.Description)
                 End Try
