@@ -33,8 +33,6 @@ Partial Public Class frmMain
             Dim tempstr As String
             Dim tempImg As Image                                        'add Image To Menu item.
             For ct = 0 To SettingData.RecentMemos.Length - 1
-                ' Entries are read in order up to the first empty one, so anything after a blank
-                ' slot is never listed.
                 If SettingData.RecentMemos(ct) = "" Then
                     Exit For
                 Else
@@ -276,7 +274,6 @@ Partial Public Class frmMain
                     File.Delete(dat.FullName)
                     GoTo getOut
                 End If
-                ' inCreateLV is True only while a single item is being built.
                 inCreateLV = True
                 createLVItem(Cdir, dat, si) ' Create LV listitems from Setting files
                 inCreateLV = False
@@ -285,7 +282,6 @@ Partial Public Class frmMain
         Next  '... Next DirInfo Loop
 getOut:
         Me.ResumeLayout(False)
-        ' Pending messages are processed before the saved order is applied to the new pages.
         Application.DoEvents()
         Me.setOrders() 'Listviewに記録順序を適用
         ' The initial category is read after setOrders, so it reflects the restored tab order.
@@ -713,8 +709,6 @@ getOut:
                 End Try
             Next
             sr.Close()
-            ' The widths are copied to settings only after the order file is closed, and
-            ' WriteSettings persists them.
             SettingData.colHeaderWidths = colHeaderWidths
             Call WriteSettings()
         Catch
