@@ -396,7 +396,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function getNewTitle(ByVal sTitle As String) As String
         Dim find As Boolean
-        Dim ptr, num, count, newTitle As Integer
+        Dim ptr, num, parenPos, titleNum As Integer
         Dim myTitle As String
         myTitle = sTitle
 
@@ -413,15 +413,15 @@ Partial Public Class frmMain
                 End If
             Next
             If find = True Then
-                count = InStr(myTitle, "(")
-                If count = 0 Then
-                    newTitle = 2
-                    myTitle = myTitle & "(" & newTitle & ")"
+                parenPos = InStr(myTitle, "(")
+                If parenPos = 0 Then
+                    titleNum = 2
+                    myTitle = myTitle & "(" & titleNum & ")"
                 Else
-                    newTitle += 1
+                    titleNum += 1
                     ' The text up to and including the first "(" is kept, and the counter replaces
                     ' the rest.
-                    myTitle = Mid(myTitle, 1, count) & newTitle & ")"
+                    myTitle = Mid(myTitle, 1, parenPos) & titleNum & ")"
                 End If
                 find = False
             Else
