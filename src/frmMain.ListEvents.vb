@@ -481,7 +481,7 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
 
-                ' DoDoDrop blocks until the drop ends. The source item is removed only for a
+                ' DoDragDrop blocks until the drop ends. The source item is removed only for a
                 ' finished move whose drop was not handled inside this same list. A Copy never
                 ' removes it.
                 If (onDragDrop = False) And (AbortDragDrop = False) And (doneDragDrop = True) Then
