@@ -403,7 +403,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub TabConMain_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabConMain.Selected
+    Private Sub TabConMain_Selected(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabConMain.Selected
         If OnSkipTagChange Then Exit Sub
 
         Me.handleTabChanged()

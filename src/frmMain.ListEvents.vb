@@ -306,7 +306,7 @@ Partial Public Class frmMain
         Next
         Return False
     End Function
-    Private Sub mmenuSetFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSetFolder.Click
+    Private Sub menuSetFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSetFolder.Click
         setDataFolder("")
         FirstTask()
     End Sub

@@ -585,7 +585,7 @@ getOut:
 
 #End Region
 
-    Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuExit.Click
+    Private Sub menuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuExit.Click
         Me.Close()
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class frmMain
     ''' Imports a .dmt or text file into the selected tab's category under a new timestamped name,
     ''' writing the memo body (.dmt) and its settings (.set) side by side in the data folder.
     ''' </summary>
-    Private Sub menuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuImportMemo.Click, tsbtnImportMemo.Click
+    Private Sub menuImportMemo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuImportMemo.Click, tsbtnImportMemo.Click
         If SettingData.DataFolder Is Nothing Then
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
@@ -433,7 +433,7 @@ Partial Public Class frmMain
         ExitTimer.Stop()
     End Sub
 
-    Private Sub TabConMain_TabIndexChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabConMain.Selected
+    Private Sub TabConMain_Selected(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabConMain.Selected
 
     End Sub
 End Class
