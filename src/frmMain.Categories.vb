@@ -35,7 +35,7 @@ Partial Public Class frmMain
                     With listViews(i) ' tpg, listview(i)
                         If .Name = "lv" & tpg.Text Then
                             ' The drag data is one string split on "|". Field 0 is the title,
-                            ' field 1 is "category:title" and field 5 is "category\name", which is
+                            ' field 1 is "category:tags" and field 5 is "category\name", which is
                             ' the memo's file path without extension. The other fields are copied
                             ' into the new item's subitems unchanged.
                             splitData = Split(CStr(e.Data.GetData(DataFormats.Text)), "|")
@@ -236,7 +236,7 @@ Partial Public Class frmMain
                     For j = 0 To listViews(i).Items.Count - 1
                         str = listViews(i).Items(j).SubItems(1).Text
                         x = InStr(str, ":")
-                        ' Mid from the ":" keeps ":title", so "Work:Budget" becomes "Home:Budget".
+                        ' Mid from the ":" keeps ":tags", so "Work:Budget" becomes "Home:Budget".
                         listViews(i).Items(j).SubItems(1).Text = NewTab & Mid(str, x)
                         str = listViews(i).Items(j).SubItems(5).Text ' .dmt file path.
                         x = InStr(str, "\")
