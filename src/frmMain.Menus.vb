@@ -164,9 +164,9 @@ Partial Public Class frmMain
         ' FldName is reassigned for every entry checked. If no entry matches, it keeps the folder
         ' of the last one read.
         Dim FldName As String = ""
-        Dim CateName As String
+        Dim MemoTitle As String
         Dim RemainStr As String
-        Dim SubCateName As String = ""
+        Dim MemoTags As String = ""
         Dim RecentMemoPath As String
         Dim i As Integer
         Dim li As Integer
@@ -174,7 +174,7 @@ Partial Public Class frmMain
         RemainStr = ""
         ' The menu text must hold a full-width colon. Without one, StrPos1 is 0 and Mid throws.
         StrPos1 = InStr(e.ClickedItem.Text, "：")
-        CateName = Mid(e.ClickedItem.Text, 1, StrPos1 - 1)
+        MemoTitle = Mid(e.ClickedItem.Text, 1, StrPos1 - 1)
 
         For i = 0 To SettingData.RecentMemos.Length - 1
             ' An empty entry ends the list and leaves without opening anything.
@@ -182,17 +182,17 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             RecentMemoPath = SettingData.RecentMemos(i)
-            ' Entries look like "A\B\C\D\rest". A must equal CateName, B is the tab, C the
-            ' subcategory, and the item key is "B\rest". For "A\B\C\D\x1" that gives the key
+            ' Entries look like "A\B\C\D\rest". A must equal MemoTitle, B is the tab, C the tags
+            ' of the memo, and the item key is "B\rest". For "A\B\C\D\x1" that gives the key
             ' "B\x1".
             StrPos1 = InStr(RecentMemoPath, "\")
             StrPos2 = InStr(StrPos1 + 1, RecentMemoPath, "\")
             FldName = Mid(RecentMemoPath, StrPos1 + 1, StrPos2 - StrPos1 - 1)
-            If Mid(RecentMemoPath, 1, StrPos1 - 1) = CateName Then
+            If Mid(RecentMemoPath, 1, StrPos1 - 1) = MemoTitle Then
                 StrPos3 = InStr(StrPos2 + 1, RecentMemoPath, "\")
                 StrPos4 = InStr(StrPos3 + 1, RecentMemoPath, "\")
 
-                SubCateName = Mid(RecentMemoPath, StrPos2 + 1, StrPos3 - StrPos2 - 1)
+                MemoTags = Mid(RecentMemoPath, StrPos2 + 1, StrPos3 - StrPos2 - 1)
                 RemainStr = Mid(RecentMemoPath, StrPos4 + 1)
 
                 For li = 0 To TabConMain.TabPages.Count - 1
@@ -209,7 +209,7 @@ Partial Public Class frmMain
                 For li = 0 To listViews(i).Items.Count - 1
                     If listViews(i).Items(li).SubItems(5).Text = FldName & "\" & RemainStr Then
                         listViews(i).Items(li).Selected = True
-                        OpenMemo(listViews(i), FldName, CateName, SubCateName, FldName & "\" & RemainStr)
+                        OpenMemo(listViews(i), FldName, MemoTitle, MemoTags, FldName & "\" & RemainStr)
                         Exit Sub
                     End If
                 Next
