@@ -42,7 +42,7 @@ Partial Public Class frmMain
             ' "Category\stamp", is the key other methods search for, and it is the file path
             ' relative to the data folder, without extension.
             item.SubItems.Add(Category & ":")   ' Category
-            item.SubItems.Add(Format(fi.LastWriteTime, "yyyy/MM/dd"))   ' LastAccessTime
+            item.SubItems.Add(Format(fi.LastWriteTime, "yyyy/MM/dd"))   ' LastWriteTime
             item.SubItems.Add(Format(fi.CreationTime, "yyyy/MM/dd"))   ' CreationTime
             item.SubItems.Add(size_disp(fi.Length))    ' Length
             item.SubItems.Add(Category & "\" & uniqPart) ' FullPath
