@@ -383,15 +383,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-        checkPrint = 0
+        printFrom = 0
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' The returned value is used as the next page's start offset. Pages continue until it
         ' reaches TextLength.
-        checkPrint = rtboxMain.Print(checkPrint,
+        printFrom = rtboxMain.Print(printFrom,
             rtboxMain.TextLength, e)
-        If checkPrint < rtboxMain.TextLength Then
+        If printFrom < rtboxMain.TextLength Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False

@@ -60,7 +60,7 @@ Partial Public Class frmMain
     Private DesItemLast As Boolean
     Private bcontKey As Boolean
     Private openMainMemoName As String
-    Private checkPrint As Integer
+    Private printFrom As Integer
     Private Abort As Boolean
     Private bTimeOut As Boolean
 
