@@ -230,8 +230,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub listViews_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
-        Dim clickedCol As System.Windows.Forms.ListView
-        clickedCol = CType(sender, System.Windows.Forms.ListView)
+        Dim clickedList As System.Windows.Forms.ListView
+        clickedList = CType(sender, System.Windows.Forms.ListView)
         ' Column 4 holds the size and is compared as an integer. All others compare as strings.
         Select Case e.Column
             Case 4
@@ -240,8 +240,8 @@ Partial Public Class frmMain
                 listViewItemSorter.Mode = ListViewItemComparer.ComparerMode.String
         End Select
         listViewItemSorter.Column = e.Column
-        clickedCol.ListViewItemSorter = listViewItemSorter
-        clickedCol.Sort()
+        clickedList.ListViewItemSorter = listViewItemSorter
+        clickedList.Sort()
     End Sub
 
 
