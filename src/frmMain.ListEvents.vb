@@ -154,8 +154,6 @@ Partial Public Class frmMain
                 If listViews(i).SelectedItems.Count = 0 Then
                     MsgBox("開きたいメモが選択されてません！", MsgBoxStyle.Information, "メモを開く")
                 Else
-                    ' Opening from the menu behaves exactly like double-clicking the selected
-                    ' item.
                     listViews_DoubleClick(listViews(i), Nothing)
                 End If
             End If

@@ -88,7 +88,6 @@ Partial Public Class frmMain
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
         End If
-        ' Only one memo-search window at a time. The flag is set before the window opens.
         If OnMemoSearching Then
             Exit Sub
         End If
@@ -280,7 +279,6 @@ Partial Public Class frmMain
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
         End If
-        ' Only one search window may be open.
         If OnSearchWin Then
             MsgBox("検索ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""検索ウィンドウ""を閉じてください！", MsgBoxStyle.Information)
             Exit Sub
