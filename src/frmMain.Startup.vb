@@ -38,10 +38,10 @@ Partial Public Class frmMain
         OpeningMemos = New ArrayList
 
         'バージョン用
-        Dim aSetFiles() As String
-        Dim aMetFiles() As String
-        Dim sSetFile As String
-        Dim sMetFile As String
+        Dim aRtfFiles() As String
+        Dim aCnfFiles() As String
+        Dim sRtfFile As String
+        Dim sCnfFile As String
 
         ' A stored back colour of 0 means these options were never saved, so all of them get
         ' defaults. The opaque colour assigned below gives a nonzero ARGB value, so this block
@@ -167,34 +167,34 @@ Partial Public Class frmMain
         'タイトル表示
         Me.Text = "メモっちゃお - " & SettingData.DataFolder
 
-        sSetFile = ""
-        sMetFile = ""
+        sRtfFile = ""
+        sCnfFile = ""
         'ver 1.4.0 拡張子変更
         '----> Ver 1.4.0
         If Directory.Exists(SettingData.DataFolder) Then
             Try
                 'rtf → dmt
-                aSetFiles = Directory.GetFiles(SettingData.DataFolder, "*.rtf", SearchOption.AllDirectories)
-                For Each sSetFile In aSetFiles
+                aRtfFiles = Directory.GetFiles(SettingData.DataFolder, "*.rtf", SearchOption.AllDirectories)
+                For Each sRtfFile In aRtfFiles
                     ' Mid keeps all but the last four characters, the ".rtf", so "memo.rtf"
                     ' becomes "memo.dmt". The first failing move ends the loop, and the message
                     ' names the file it stopped at.
-                    File.Move(sSetFile, Mid(sSetFile, 1, sSetFile.Length - 4) & ".dmt")
+                    File.Move(sRtfFile, Mid(sRtfFile, 1, sRtfFile.Length - 4) & ".dmt")
                 Next
             Catch ex As Exception
-                MsgBox(".rtf -> .dmt 変換エラー：" & sSetFile & " " & Err.Description)
+                MsgBox(".rtf -> .dmt 変換エラー：" & sRtfFile & " " & Err.Description)
             End Try
 
             Try
                 'cnf -> set
-                aMetFiles = Directory.GetFiles(SettingData.DataFolder, "*.cnf", SearchOption.AllDirectories)
-                For Each sMetFile In aMetFiles
+                aCnfFiles = Directory.GetFiles(SettingData.DataFolder, "*.cnf", SearchOption.AllDirectories)
+                For Each sCnfFile In aCnfFiles
                     ' Same four-character cut as above, so "memo.cnf" becomes "memo.set".
-                    File.Move(sMetFile, Mid(sMetFile, 1, sMetFile.Length - 4) & ".set")
+                    File.Move(sCnfFile, Mid(sCnfFile, 1, sCnfFile.Length - 4) & ".set")
                 Next
 
             Catch ex As Exception
-                MsgBox(".cnf -> .set 変換エラー：" & sMetFile & " " & Err.Description)
+                MsgBox(".cnf -> .set 変換エラー：" & sCnfFile & " " & Err.Description)
             End Try
         End If
         '<---- Ver 1.4.0
