@@ -31,8 +31,6 @@ Partial Public Class frmMain
             End
         End If
 
-        ' Gives the last category and title a string value so later comparisons and concatenation
-        ' never see Nothing.
         If SettingData.LastCategory Is Nothing Then SettingData.LastCategory = ""
         If SettingData.LastTitle Is Nothing Then SettingData.LastTitle = ""
 
@@ -40,10 +38,10 @@ Partial Public Class frmMain
         OpeningMemos = New ArrayList
 
         'バージョン用
-        Dim aSetFiles() As String
-        Dim aMetFiles() As String
-        Dim sSetFile As String
-        Dim sMetFile As String
+        Dim aRtfFiles() As String
+        Dim aCnfFiles() As String
+        Dim sRtfFile As String
+        Dim sCnfFile As String
 
         ' A stored back colour of 0 means these options were never saved, so all of them get
         ' defaults. The opaque colour assigned below gives a nonzero ARGB value, so this block
@@ -72,7 +70,6 @@ Partial Public Class frmMain
         ElseIf Not Directory.Exists(SettingData.DataFolder) Then
             'データフォルダーがない
             MsgBox("下記のデータフォルダが見つかりません！" & vbCrLf & vbCrLf & " " & SettingData.DataFolder, MsgBoxStyle.Exclamation)
-            ' Warns first and then asks for a new folder, because the saved path no longer exists.
             setDataFolder("メモを保存するデータフォルダを指定してください。")
         End If
 
@@ -104,7 +101,6 @@ Partial Public Class frmMain
             Dim fPass As New frmPassword
             fPass.StartPosition = FormStartPosition.CenterScreen
             fPass.ShowDialog()
-            ' On a wrong password the form is closed and Exit Sub skips the rest of the loading.
             If fPass.pass <> SettingData.StartPass Then
                 Abort = True
                 Me.Close()
@@ -171,36 +167,34 @@ Partial Public Class frmMain
         'タイトル表示
         Me.Text = "メモっちゃお - " & SettingData.DataFolder
 
-        ' Reset here so a failure inside GetFiles, before any file is taken, reports an empty name
-        ' rather than a stale one.
-        sSetFile = ""
-        sMetFile = ""
+        sRtfFile = ""
+        sCnfFile = ""
         'ver 1.4.0 拡張子変更
         '----> Ver 1.4.0
         If Directory.Exists(SettingData.DataFolder) Then
             Try
                 'rtf → dmt
-                aSetFiles = Directory.GetFiles(SettingData.DataFolder, "*.rtf", SearchOption.AllDirectories)
-                For Each sSetFile In aSetFiles
+                aRtfFiles = Directory.GetFiles(SettingData.DataFolder, "*.rtf", SearchOption.AllDirectories)
+                For Each sRtfFile In aRtfFiles
                     ' Mid keeps all but the last four characters, the ".rtf", so "memo.rtf"
                     ' becomes "memo.dmt". The first failing move ends the loop, and the message
                     ' names the file it stopped at.
-                    File.Move(sSetFile, Mid(sSetFile, 1, sSetFile.Length - 4) & ".dmt")
+                    File.Move(sRtfFile, Mid(sRtfFile, 1, sRtfFile.Length - 4) & ".dmt")
                 Next
             Catch ex As Exception
-                MsgBox(".rtf -> .dmt 変換エラー：" & sSetFile & " " & Err.Description)
+                MsgBox(".rtf -> .dmt 変換エラー：" & sRtfFile & " " & Err.Description)
             End Try
 
             Try
                 'cnf -> set
-                aMetFiles = Directory.GetFiles(SettingData.DataFolder, "*.cnf", SearchOption.AllDirectories)
-                For Each sMetFile In aMetFiles
+                aCnfFiles = Directory.GetFiles(SettingData.DataFolder, "*.cnf", SearchOption.AllDirectories)
+                For Each sCnfFile In aCnfFiles
                     ' Same four-character cut as above, so "memo.cnf" becomes "memo.set".
-                    File.Move(sMetFile, Mid(sMetFile, 1, sMetFile.Length - 4) & ".set")
+                    File.Move(sCnfFile, Mid(sCnfFile, 1, sCnfFile.Length - 4) & ".set")
                 Next
 
             Catch ex As Exception
-                MsgBox(".cnf -> .set 変換エラー：" & sMetFile & " " & Err.Description)
+                MsgBox(".cnf -> .set 変換エラー：" & sCnfFile & " " & Err.Description)
             End Try
         End If
         '<---- Ver 1.4.0
@@ -218,8 +212,6 @@ Partial Public Class frmMain
         If Directory.Exists(SettingData.DataFolder) Then
             '----> Ver 1.9.7.1
             OnSkipTagChange = True
-            ' The flag is True only while the category tabs and lists are built and is cleared
-            ' right after.
             CreateMemos()
             OnSkipTagChange = False
             '<---- Ver 1.9.7.1
@@ -228,7 +220,6 @@ Partial Public Class frmMain
 
         'メインリッチテキストボックス
         TabConMain.DrawMode = TabDrawMode.OwnerDrawFixed
-        ' DrawItem is only raised while DrawMode is OwnerDrawFixed, which is set just above.
         AddHandler TabConMain.DrawItem, New DrawItemEventHandler(AddressOf Me.TabConMain_DrawItem)
 
         rtboxMain.DetectUrls = True
@@ -245,7 +236,6 @@ Partial Public Class frmMain
         listViewItemSorter.ColumnModes = New WelbeBex.ListViewItemComparer.ComparerMode() {ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.Integer}
 
         FirstTimer.Start()
-        ' Set last, after the lists, handlers and sorter are ready.
         frmLoaded = True
         Exit Sub
     End Sub
@@ -256,7 +246,6 @@ Partial Public Class frmMain
         Try
             'コントロールからTabPageとタブの文字列を取得
             Dim tc As TabControl = CType(sender, TabControl)
-            ' e.Index is the index of the tab being painted.
             Dim sTabName As String = tc.TabPages(e.Index).Text
 
             'TabItemのBounds
@@ -375,7 +364,6 @@ Partial Public Class frmMain
         isl.IconLocation = Application.ExecutablePath & ",0"
         isl.Save()
 
-        ' Releases the COM reference to the shortcut object once it is saved.
         If IsComObject(isl) Then ReleaseComObject(isl)
 
     End Sub
@@ -387,9 +375,9 @@ Partial Public Class frmMain
     Private Sub FirstTask()
         Dim i As Integer, j As Integer
         Dim bOpened As Boolean
-        Dim Path As String
+        Dim sTags As String
         Dim iPos As Integer
-        Dim Title As String
+        Dim sFileName As String
 
         Try
             '最後のメモを開く場合
@@ -414,13 +402,13 @@ Partial Public Class frmMain
                                 ' InStr is 1-based and Mid starts after the first ":", so
                                 ' "abc:def" gives "def". With no ":", InStr gives 0 and the whole
                                 ' text is kept.
-                                Path = listViews(i).Items(j).SubItems(1).Text
-                                iPos = InStr(Path, ":")
-                                Path = Mid(Path, iPos + 1)
-                                ' The sixth column holds the text passed to OpenMemo as the title.
-                                Title = listViews(i).Items(j).SubItems(5).Text
+                                sTags = listViews(i).Items(j).SubItems(1).Text
+                                iPos = InStr(sTags, ":")
+                                sTags = Mid(sTags, iPos + 1)
+                                ' The sixth column holds the memo's file name, "category\name".
+                                sFileName = listViews(i).Items(j).SubItems(5).Text
 
-                                OpenMemo(listViews(i), SettingData.LastCategory, SettingData.LastTitle, Path, Title)
+                                OpenMemo(listViews(i), SettingData.LastCategory, SettingData.LastTitle, sTags, sFileName)
                                 bOpened = True
                                 Exit For
                             End If
@@ -433,7 +421,6 @@ Partial Public Class frmMain
 
             Else
 
-                ' Returning here also skips the temp folder cleanup below.
                 If SettingData.DataFolder Is Nothing Then
                     Exit Sub
                 End If

@@ -8,7 +8,7 @@ Partial Public Class frmMain
     ''' Imports a .dmt or text file into the selected tab's category under a new timestamped name,
     ''' writing the memo body (.dmt) and its settings (.set) side by side in the data folder.
     ''' </summary>
-    Private Sub menuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuImportMemo.Click, tsbtnImportMemo.Click
+    Private Sub menuImportMemo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuImportMemo.Click, tsbtnImportMemo.Click
         If SettingData.DataFolder Is Nothing Then
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
@@ -42,7 +42,7 @@ Partial Public Class frmMain
             ' "Category\stamp", is the key other methods search for, and it is the file path
             ' relative to the data folder, without extension.
             item.SubItems.Add(Category & ":")   ' Category
-            item.SubItems.Add(Format(fi.LastWriteTime, "yyyy/MM/dd"))   ' LastAccessTime
+            item.SubItems.Add(Format(fi.LastWriteTime, "yyyy/MM/dd"))   ' LastWriteTime
             item.SubItems.Add(Format(fi.CreationTime, "yyyy/MM/dd"))   ' CreationTime
             item.SubItems.Add(size_disp(fi.Length))    ' Length
             item.SubItems.Add(Category & "\" & uniqPart) ' FullPath
@@ -88,7 +88,6 @@ Partial Public Class frmMain
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
         End If
-        ' Only one memo-search window at a time. The flag is set before the window opens.
         If OnMemoSearching Then
             Exit Sub
         End If
@@ -164,9 +163,9 @@ Partial Public Class frmMain
         ' FldName is reassigned for every entry checked. If no entry matches, it keeps the folder
         ' of the last one read.
         Dim FldName As String = ""
-        Dim CateName As String
+        Dim MemoTitle As String
         Dim RemainStr As String
-        Dim SubCateName As String = ""
+        Dim MemoTags As String = ""
         Dim RecentMemoPath As String
         Dim i As Integer
         Dim li As Integer
@@ -174,7 +173,7 @@ Partial Public Class frmMain
         RemainStr = ""
         ' The menu text must hold a full-width colon. Without one, StrPos1 is 0 and Mid throws.
         StrPos1 = InStr(e.ClickedItem.Text, "：")
-        CateName = Mid(e.ClickedItem.Text, 1, StrPos1 - 1)
+        MemoTitle = Mid(e.ClickedItem.Text, 1, StrPos1 - 1)
 
         For i = 0 To SettingData.RecentMemos.Length - 1
             ' An empty entry ends the list and leaves without opening anything.
@@ -182,17 +181,17 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             RecentMemoPath = SettingData.RecentMemos(i)
-            ' Entries look like "A\B\C\D\rest". A must equal CateName, B is the tab, C the
-            ' subcategory, and the item key is "B\rest". For "A\B\C\D\x1" that gives the key
+            ' Entries look like "A\B\C\D\rest". A must equal MemoTitle, B is the tab, C the tags
+            ' of the memo, and the item key is "B\rest". For "A\B\C\D\x1" that gives the key
             ' "B\x1".
             StrPos1 = InStr(RecentMemoPath, "\")
             StrPos2 = InStr(StrPos1 + 1, RecentMemoPath, "\")
             FldName = Mid(RecentMemoPath, StrPos1 + 1, StrPos2 - StrPos1 - 1)
-            If Mid(RecentMemoPath, 1, StrPos1 - 1) = CateName Then
+            If Mid(RecentMemoPath, 1, StrPos1 - 1) = MemoTitle Then
                 StrPos3 = InStr(StrPos2 + 1, RecentMemoPath, "\")
                 StrPos4 = InStr(StrPos3 + 1, RecentMemoPath, "\")
 
-                SubCateName = Mid(RecentMemoPath, StrPos2 + 1, StrPos3 - StrPos2 - 1)
+                MemoTags = Mid(RecentMemoPath, StrPos2 + 1, StrPos3 - StrPos2 - 1)
                 RemainStr = Mid(RecentMemoPath, StrPos4 + 1)
 
                 For li = 0 To TabConMain.TabPages.Count - 1
@@ -209,7 +208,7 @@ Partial Public Class frmMain
                 For li = 0 To listViews(i).Items.Count - 1
                     If listViews(i).Items(li).SubItems(5).Text = FldName & "\" & RemainStr Then
                         listViews(i).Items(li).Selected = True
-                        OpenMemo(listViews(i), FldName, CateName, SubCateName, FldName & "\" & RemainStr)
+                        OpenMemo(listViews(i), FldName, MemoTitle, MemoTags, FldName & "\" & RemainStr)
                         Exit Sub
                     End If
                 Next
@@ -230,8 +229,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub listViews_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
-        Dim clickedCol As System.Windows.Forms.ListView
-        clickedCol = CType(sender, System.Windows.Forms.ListView)
+        Dim clickedList As System.Windows.Forms.ListView
+        clickedList = CType(sender, System.Windows.Forms.ListView)
         ' Column 4 holds the size and is compared as an integer. All others compare as strings.
         Select Case e.Column
             Case 4
@@ -240,8 +239,8 @@ Partial Public Class frmMain
                 listViewItemSorter.Mode = ListViewItemComparer.ComparerMode.String
         End Select
         listViewItemSorter.Column = e.Column
-        clickedCol.ListViewItemSorter = listViewItemSorter
-        clickedCol.Sort()
+        clickedList.ListViewItemSorter = listViewItemSorter
+        clickedList.Sort()
     End Sub
 
 
@@ -280,7 +279,6 @@ Partial Public Class frmMain
             MsgBox("データフォルダを設定してください！", MsgBoxStyle.OkOnly, "メモっちゃお")
             Exit Sub
         End If
-        ' Only one search window may be open.
         If OnSearchWin Then
             MsgBox("検索ウィンドウは複数同時に開けません！" & vbCrLf & "先に開いている""検索ウィンドウ""を閉じてください！", MsgBoxStyle.Information)
             Exit Sub
@@ -383,15 +381,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-        checkPrint = 0
+        printFrom = 0
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' The returned value is used as the next page's start offset. Pages continue until it
         ' reaches TextLength.
-        checkPrint = rtboxMain.Print(checkPrint,
+        printFrom = rtboxMain.Print(printFrom,
             rtboxMain.TextLength, e)
-        If checkPrint < rtboxMain.TextLength Then
+        If printFrom < rtboxMain.TextLength Then
             e.HasMorePages = True
         Else
             e.HasMorePages = False
@@ -433,7 +431,7 @@ Partial Public Class frmMain
         ExitTimer.Stop()
     End Sub
 
-    Private Sub TabConMain_TabIndexChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabConMain.Selected
+    Private Sub TabConMain_Selected(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabConMain.Selected
 
     End Sub
 End Class

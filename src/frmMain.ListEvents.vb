@@ -154,8 +154,6 @@ Partial Public Class frmMain
                 If listViews(i).SelectedItems.Count = 0 Then
                     MsgBox("開きたいメモが選択されてません！", MsgBoxStyle.Information, "メモを開く")
                 Else
-                    ' Opening from the menu behaves exactly like double-clicking the selected
-                    ' item.
                     listViews_DoubleClick(listViews(i), Nothing)
                 End If
             End If
@@ -306,7 +304,7 @@ Partial Public Class frmMain
         Next
         Return False
     End Function
-    Private Sub mmenuSetFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSetFolder.Click
+    Private Sub menuSetFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSetFolder.Click
         setDataFolder("")
         FirstTask()
     End Sub
@@ -396,7 +394,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function getNewTitle(ByVal sTitle As String) As String
         Dim find As Boolean
-        Dim ptr, num, count, newTitle As Integer
+        Dim ptr, num, parenPos, titleNum As Integer
         Dim myTitle As String
         myTitle = sTitle
 
@@ -413,15 +411,15 @@ Partial Public Class frmMain
                 End If
             Next
             If find = True Then
-                count = InStr(myTitle, "(")
-                If count = 0 Then
-                    newTitle = 2
-                    myTitle = myTitle & "(" & newTitle & ")"
+                parenPos = InStr(myTitle, "(")
+                If parenPos = 0 Then
+                    titleNum = 2
+                    myTitle = myTitle & "(" & titleNum & ")"
                 Else
-                    newTitle += 1
+                    titleNum += 1
                     ' The text up to and including the first "(" is kept, and the counter replaces
                     ' the rest.
-                    myTitle = Mid(myTitle, 1, count) & newTitle & ")"
+                    myTitle = Mid(myTitle, 1, parenPos) & titleNum & ")"
                 End If
                 find = False
             Else
@@ -481,7 +479,7 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
 
-                ' DoDoDrop blocks until the drop ends. The source item is removed only for a
+                ' DoDragDrop blocks until the drop ends. The source item is removed only for a
                 ' finished move whose drop was not handled inside this same list. A Copy never
                 ' removes it.
                 If (onDragDrop = False) And (AbortDragDrop = False) And (doneDragDrop = True) Then
