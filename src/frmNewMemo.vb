@@ -32,7 +32,6 @@ Public Class frmNewMemo
     Dim saveFileFolder As String
 
     Private Sub frmNewMemo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim fp As Object
         Dim idx As Integer
         Dim hsize As Integer
         Dim sd As IO.StreamReader
@@ -205,7 +204,6 @@ Public Class frmNewMemo
         End If
 
         WatchClosing.Start()
-        fp = rtboxContents.EnableAutoDragDrop
 
         onLoading = False
         Paste_Enable()
