@@ -37,7 +37,7 @@ Public Class frmNewMemo
         Dim sd As IO.StreamReader
         Dim sFile() As String
         Dim tsTags() As String
-        Dim wTags As String()
+        Dim wFiles As String()
 
         ' Level 0 hides or disables tags, attachments, the Tool menu and memo appending. The
         ' attachment list is also only filled when the level is above 0.
@@ -165,8 +165,8 @@ Public Class frmNewMemo
             If SettingData.License.Level > 0 Then
                 If IO.File.Exists(Mid(FileName, 1, FileName.Length - 4) & ".zip") Then
                     lvAttachFiles.Visible = True
-                    wTags = listcompZip(Mid(FileName, 1, FileName.Length - 4) & ".zip")
-                    AddLV(lvAttachFiles, wTags, True)
+                    wFiles = listcompZip(Mid(FileName, 1, FileName.Length - 4) & ".zip")
+                    AddLV(lvAttachFiles, wFiles, True)
                 Else
                     lvAttachFiles.Visible = False
                 End If
