@@ -356,8 +356,7 @@ Public Class frmNewMemo
     End Sub
 
     ''' <summary>
-    ''' Returns False when any item in this category's list has the title box's text. The argument
-    ''' is not used, and there is no self-exclusion.
+    ''' Returns False when any item in this category's list has the title box's text.
     ''' </summary>
     Private Function checkTitle(ByVal newTitle As String) As Boolean
         Dim idx1 As Integer
