@@ -399,7 +399,7 @@ Public Class frmNewMemo
         For idx = 0 To wlv.Items.Count - 1
             wFPath = Category & "\" & System.IO.Path.GetFileNameWithoutExtension(filePath)
             ' category内にタイトルが同じファイルが存在し，それが自分自身でない場合は重複
-            If wlv.Items(idx).Text = newTitle And Not wlv.Items(idx).SubItems(5).Text = Category & "\" & System.IO.Path.GetFileNameWithoutExtension(filePath) Then
+            If wlv.Items(idx).Text = newTitle And Not wlv.Items(idx).SubItems(5).Text = wFPath Then
                 Return False
             End If
         Next
