@@ -481,7 +481,6 @@ Public Class frmNewMemo
     '全体のフォント設定
     Private Sub menuFontAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuFontAll.Click
         Dim wDialog
-        Dim f1 As Font
 
 
         ' Setting the box's Font resets every font that was set on a range of text, so the user
@@ -495,8 +494,7 @@ Public Class frmNewMemo
             wDialog.font = rtboxContents.Font
 
             If wDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                f1 = wDialog.Font
-                rtboxContents.Font = f1
+                rtboxContents.Font = wDialog.Font
                 rtboxContents.Modified = True ' Mono's RichTextBox sets it on no format change
             End If
             wDialog.dispose()
