@@ -1069,14 +1069,7 @@ INSERTPROC:
         Dim g As Graphics = Me.CreateGraphics()
 
 
-        Dim size As SizeF = g.MeasureString(str, myFont)
-        Dim sz As New SizeF
-        Dim IWidth As Integer = size.Width
-        Dim IHeight As Integer = size.Height
-        sz.Width = size.Width
-        sz.Height = size.Height
-
-        Return sz
+        Return g.MeasureString(str, myFont)
 
     End Function
 
