@@ -798,7 +798,7 @@ Public Class frmNewMemo
         rtboxContents.SelectionStart = 0
         s = rtboxContents.SelectedRtf
 
-        ' Writes a fixed RTF block at the start of the text. No control handles this routine.
+        ' Writes a fixed RTF block at the start of the text.
         rtboxContents.SelectedRtf = "{\rtf1\ansi\ansicpg932\deff0\deflang1033\deflangfe1041" & _
             "{\fonttbl{\f0\fswiss\fcharset0 Arial;}" & _
             "{\f1\fnil\fcharset128 MS UI Gothic;}}" & _
