@@ -1126,7 +1126,7 @@ INSERTPROC:
         FileDrop(wStr)
 
     End Sub
-    Private Sub lvAppendFiles_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragEnter
+    Private Sub lvAttachFiles_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragEnter
 
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.Copy
@@ -1135,7 +1135,7 @@ INSERTPROC:
 
     End Sub
 
-    Private Sub lvAppendFiles_DragDrop(ByVal sender As System.Object, _
+    Private Sub lvAttachFiles_DragDrop(ByVal sender As System.Object, _
                                        ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragDrop
 
         Dim wStr() As String
