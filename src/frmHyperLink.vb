@@ -1,6 +1,5 @@
 ''' <summary>
-''' Caller reads done, DispText and URL after close; both texts are passed on unchecked and may be
-''' empty.
+''' Caller reads done, DispText and URL after close.
 ''' </summary>
 Public Class frmHyperLink
 
