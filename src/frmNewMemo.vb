@@ -32,13 +32,12 @@ Public Class frmNewMemo
     Dim saveFileFolder As String
 
     Private Sub frmNewMemo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim fp As Object
         Dim idx As Integer
         Dim hsize As Integer
         Dim sd As IO.StreamReader
         Dim sFile() As String
         Dim tsTags() As String
-        Dim wTags As String()
+        Dim wFiles As String()
 
         ' Level 0 hides or disables tags, attachments, the Tool menu and memo appending. The
         ' attachment list is also only filled when the level is above 0.
@@ -166,8 +165,8 @@ Public Class frmNewMemo
             If SettingData.License.Level > 0 Then
                 If IO.File.Exists(Mid(FileName, 1, FileName.Length - 4) & ".zip") Then
                     lvAttachFiles.Visible = True
-                    wTags = listcompZip(Mid(FileName, 1, FileName.Length - 4) & ".zip")
-                    AddLV(lvAttachFiles, wTags, True)
+                    wFiles = listcompZip(Mid(FileName, 1, FileName.Length - 4) & ".zip")
+                    AddLV(lvAttachFiles, wFiles, True)
                 Else
                     lvAttachFiles.Visible = False
                 End If
@@ -205,7 +204,6 @@ Public Class frmNewMemo
         End If
 
         WatchClosing.Start()
-        fp = rtboxContents.EnableAutoDragDrop
 
         onLoading = False
         Paste_Enable()
@@ -358,8 +356,7 @@ Public Class frmNewMemo
     End Sub
 
     ''' <summary>
-    ''' Returns False when any item in this category's list has the title box's text. The argument
-    ''' is not used, and there is no self-exclusion.
+    ''' Returns False when any item in this category's list has the title box's text.
     ''' </summary>
     Private Function checkTitle(ByVal newTitle As String) As Boolean
         Dim idx1 As Integer
@@ -402,7 +399,7 @@ Public Class frmNewMemo
         For idx = 0 To wlv.Items.Count - 1
             wFPath = Category & "\" & System.IO.Path.GetFileNameWithoutExtension(filePath)
             ' category内にタイトルが同じファイルが存在し，それが自分自身でない場合は重複
-            If wlv.Items(idx).Text = newTitle And Not wlv.Items(idx).SubItems(5).Text = Category & "\" & System.IO.Path.GetFileNameWithoutExtension(filePath) Then
+            If wlv.Items(idx).Text = newTitle And Not wlv.Items(idx).SubItems(5).Text = wFPath Then
                 Return False
             End If
         Next
@@ -484,7 +481,6 @@ Public Class frmNewMemo
     '全体のフォント設定
     Private Sub menuFontAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuFontAll.Click
         Dim wDialog
-        Dim f1 As Font
 
 
         ' Setting the box's Font resets every font that was set on a range of text, so the user
@@ -498,8 +494,7 @@ Public Class frmNewMemo
             wDialog.font = rtboxContents.Font
 
             If wDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                f1 = wDialog.Font
-                rtboxContents.Font = f1
+                rtboxContents.Font = wDialog.Font
                 rtboxContents.Modified = True ' Mono's RichTextBox sets it on no format change
             End If
             wDialog.dispose()
@@ -803,7 +798,7 @@ Public Class frmNewMemo
         rtboxContents.SelectionStart = 0
         s = rtboxContents.SelectedRtf
 
-        ' Writes a fixed RTF block at the start of the text. No control handles this routine.
+        ' Writes a fixed RTF block at the start of the text.
         rtboxContents.SelectedRtf = "{\rtf1\ansi\ansicpg932\deff0\deflang1033\deflangfe1041" & _
             "{\fonttbl{\f0\fswiss\fcharset0 Arial;}" & _
             "{\f1\fnil\fcharset128 MS UI Gothic;}}" & _
@@ -1074,14 +1069,7 @@ INSERTPROC:
         Dim g As Graphics = Me.CreateGraphics()
 
 
-        Dim size As SizeF = g.MeasureString(str, myFont)
-        Dim sz As New SizeF
-        Dim IWidth As Integer = size.Width
-        Dim IHeight As Integer = size.Height
-        sz.Width = size.Width
-        sz.Height = size.Height
-
-        Return sz
+        Return g.MeasureString(str, myFont)
 
     End Function
 
@@ -1138,7 +1126,7 @@ INSERTPROC:
         FileDrop(wStr)
 
     End Sub
-    Private Sub lvAppendFiles_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragEnter
+    Private Sub lvAttachFiles_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragEnter
 
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.Copy
@@ -1147,7 +1135,7 @@ INSERTPROC:
 
     End Sub
 
-    Private Sub lvAppendFiles_DragDrop(ByVal sender As System.Object, _
+    Private Sub lvAttachFiles_DragDrop(ByVal sender As System.Object, _
                                        ByVal e As System.Windows.Forms.DragEventArgs) Handles lvAttachFiles.DragDrop
 
         Dim wStr() As String
