@@ -75,14 +75,12 @@ Public Class frmReplace
 
         Dim selectButton As Button
         selectButton = sender
-        ' The values 4 and 2 are RichTextBoxFinds.MatchCase and WholeWord. Summed, both checked
-        ' gives 6.
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
         If selectButton.Name = "btnSearchDown" Then
             If Not SearchDown Then iFound = -2
@@ -119,9 +117,8 @@ Public Class frmReplace
                 Exit Sub
             End If
 
-            ' The flag &H10 is RichTextBoxFinds.Reverse, so Find returns the last match that lies
-            ' between 0 and the caret.
-            iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+            ' Reverse makes Find return the last match that lies between 0 and the caret.
+            iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
             If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
             If iFound = -1 Then
@@ -142,10 +139,10 @@ Public Class frmReplace
 
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
 
         If SearchDown Then
@@ -167,7 +164,7 @@ Public Class frmReplace
             If iStart = 0 Then
                 lblMess.Text = "これ以上、上には見つかりません。"
             Else
-                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
                 If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
                 If iFound = -1 Then
@@ -193,10 +190,10 @@ Public Class frmReplace
         lblMess.Text = ""
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
 
         Do
@@ -217,7 +214,7 @@ Public Class frmReplace
                     lblMess.Text = "これ以上、上には見つかりません。"
                     Exit Do
                 End If
-                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
                 If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
                 If iFound = -1 Then
                     lblMess.Text = "これ以上、上には見つかりません。"

@@ -76,10 +76,8 @@ Public Class frmSearch
         'curent buttonを取得
         Dim btn As Button = CType(sender, Button)
 
-        ' These RichTextBoxFinds values are summed into one flag set: 4 is MatchCase and 2 is
-        ' WholeWord.
-        If cboxMatchCase.Checked Then iSearchOptions += 4
-        If cboxWholeWord.Checked Then iSearchOptions += 2
+        If cboxMatchCase.Checked Then iSearchOptions += RichTextBoxFinds.MatchCase
+        If cboxWholeWord.Checked Then iSearchOptions += RichTextBoxFinds.WholeWord
 
         If btn.Name = "btnSearchDown" Then
 
@@ -118,11 +116,11 @@ Public Class frmSearch
                 Exit Sub
             End If
             If SettingData.Sel_search2 Then
-                ' Adding 16 sets Reverse. The range ends at the selection start, so the current
-                ' match is skipped and the nearest hit above it is found.
-                iFound = rtboxContents.Find(comboxFindText2.Text, 0, iStart, iSearchOptions + 16)
+                ' The range ends at the selection start, so the current match is skipped and the
+                ' nearest hit above it is found.
+                iFound = rtboxContents.Find(comboxFindText2.Text, 0, iStart, iSearchOptions + RichTextBoxFinds.Reverse)
             Else
-                iFound = rtboxContents.Find(comboxFindText.Text, 0, iStart, iSearchOptions + 16)
+                iFound = rtboxContents.Find(comboxFindText.Text, 0, iStart, iSearchOptions + RichTextBoxFinds.Reverse)
             End If
             If iFound >= 0 Then rtboxContents.Select(iFound, If(SettingData.Sel_search2, comboxFindText2, comboxFindText).Text.Length) ' Mono's Find does not select
             If iFound = -1 Then
