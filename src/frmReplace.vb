@@ -42,7 +42,7 @@ Public Class frmReplace
         Me.Close()
 
     End Sub
-    Private Sub frmSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmReplace_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SaveText(comboxSearch, SettingData.recentSearches)
         SaveText(comboxReplace, SettingData.recentReplaces)
         OnReplaceWin = False
