@@ -15,7 +15,6 @@ Public Class frmReplace
 
         Dim mydata As String
         Dim stArr() As String
-        ' An item containing "|" comes back as separate entries on the next load.
         If SettingData.recentSearches <> "" Then
             stArr = Split(SettingData.recentSearches, "|")
             For Each mydata In stArr
@@ -59,7 +58,6 @@ Public Class frmReplace
             saveString += mydata + "|" '入力値を取得
         Next
         If saveString <> "" Then
-            ' This drops the trailing separator. For items "a" and "b", "a|b|" becomes "a|b".
             saveString = Mid(saveString, 1, saveString.Length - 1)
         End If
     End Sub
@@ -175,7 +173,6 @@ Public Class frmReplace
                 End If
             End If
         End If
-        ' This also runs when nothing was replaced.
         CType(rtboxContents.FindForm(), frmNewMemo).UnReDo_Enable() ' the editor that opened this window, not the default instance
     End Sub
 

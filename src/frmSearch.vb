@@ -5,17 +5,12 @@ Public Class frmSearch
     Private iFound As Integer = -2
     Private SearchNext As Boolean
 
-    ''' <summary>
-    ''' OnSearchWin stays set while the dialog is open, and FormClosing clears it.
-    ''' </summary>
     Private Sub frmSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         OnSearchWin = True
         Dim searchword As String
 
         '前回検索語句の復元
         If Not SettingData.recentFindTexts = "" Then
-            ' History is stored comma-joined, so a term containing a comma comes back as separate
-            ' items.
             Dim resultarray() As String = Split(SettingData.recentFindTexts, ",")
             For Each searchword In resultarray
                 comboxFindText.Items.Add(searchword)
@@ -42,10 +37,6 @@ Public Class frmSearch
         OnSearchWin = False
     End Sub
 
-    ''' <summary>
-    ''' ByRef writes the joined string back into the passed setting. Items "a" and "b" build "a,b,"
-    ''' and the trailing comma is cut to give "a,b".
-    ''' </summary>
     Private Sub SaveText(ByVal comboxX As ComboBox, ByRef saveString As String)
         If comboxX.Items.Count > 0 Then
             Dim searchword As String
@@ -83,10 +74,10 @@ Public Class frmSearch
 
             'Down Search
             If rtboxContents.SelectedText.Length = 0 Then
-                ' With a selection, the search starts after it so the same match is not found
-                ' again.
                 iStart = rtboxContents.SelectionStart
             Else
+                ' With a selection, the search starts after it so the same match is not found
+                ' again.
                 iStart = rtboxContents.SelectionStart + rtboxContents.SelectedText.Length
             End If
 
