@@ -51,9 +51,9 @@ Partial Public Class frmLoadSaveSetting
         If System.IO.Directory.Exists(sFolder) Then
             Dim dtUpdate As DateTime
             Dim dtCreate As DateTime
-            Dim i As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(sFolder)
+            Dim dirInfo As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(sFolder)
             Dim fileSetNames As System.IO.FileInfo()
-            fileSetNames = i.GetFiles(sExt)
+            fileSetNames = dirInfo.GetFiles(sExt)
 
             lblFolder.Text = sFolder
             lvSetName.Items.Clear()
