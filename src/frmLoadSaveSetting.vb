@@ -14,9 +14,6 @@ Partial Public Class frmLoadSaveSetting
     Public SetType As String   'Load/Save/Delete
 
     Public Loaded As Boolean  '読込完了でTrue
-    ''' <summary>
-    ''' Closing with the window frame leaves done at False, the same as the close button.
-    ''' </summary>
     Public done As Boolean    'ダイアログ閉じるでTrue
 
     Public Sub New()
@@ -35,7 +32,6 @@ Partial Public Class frmLoadSaveSetting
             SettingData.MemoSearchCondFolder = SettingData.DataFolder
         End If
 
-        ' Only "MemoSearch" fills the list; any other SetType leaves it empty.
         Select Case SetType
             Case "MemoSearch"
                 DispSetFiles(SettingData.MemoSearchCondFolder, "*.sea")
@@ -88,7 +84,6 @@ Partial Public Class frmLoadSaveSetting
             If tboxSetName.Text = lvSetName.Items(i).Text Then
                 If MsgBox(tboxSetName.Text & " を上書きしてもいいですか？", _
                            vbQuestion + vbYesNo) = vbNo Then
-                    ' Answering No keeps the dialog open with nothing changed.
                     Exit Sub
                 End If
                 lvSetName.Items.RemoveAt(i)
