@@ -256,8 +256,7 @@ Public Class frmSearchMemo
         '検索コンボの内容をセーブする
         tmpStr = ""
         SettingData.MemoSearchTitleSub = comboxTitleSub.Text
-        ' Items are joined with commas (spaces for tags). An entry that contains the separator
-        ' comes back from Load as several entries.
+        ' Items are joined with commas (spaces for tags).
         For i = 0 To comboxTitle.Items.Count - 1
             tmpStr = tmpStr & comboxTitle.Items(i).ToString & ","
         Next
@@ -729,8 +728,6 @@ Public Class frmSearchMemo
                     ResultColHeaders(i).Width = SettingData.MemoSearchcolHeadWAttachFiles
                 End If
             End If
-            ' Checked after the prefix tests, so any header whose text contains 日, search words
-            ' included, takes the date width.
             If InStr(strHeaders(i - 3), "日") <> 0 Then
                 If SettingData.MemoSearchcolHeadWDate = 0 Then
                     ResultColHeaders(i).Width = 100
@@ -1458,8 +1455,6 @@ Next_searchSTR:
             Exit Sub
         End If
 
-        ' This is a substring test on the typed text, so a tag counts as entered if it is part of
-        ' a longer entered tag.
         If InStr(comboxTags.Text, comboxAlltags.SelectedItem.ToString) = 0 Then
             If comboxTags.Text = "" Then
                 comboxTags.Text = comboxAlltags.SelectedItem.ToString
