@@ -14,9 +14,6 @@ Partial Public Class frmLoadSaveSetting
     Public SetType As String   'Load/Save/Delete
 
     Public Loaded As Boolean  '読込完了でTrue
-    ''' <summary>
-    ''' Closing with the window frame leaves done at False, the same as the close button.
-    ''' </summary>
     Public done As Boolean    'ダイアログ閉じるでTrue
 
     Public Sub New()
@@ -35,7 +32,6 @@ Partial Public Class frmLoadSaveSetting
             SettingData.MemoSearchCondFolder = SettingData.DataFolder
         End If
 
-        ' Only "MemoSearch" fills the list; any other SetType leaves it empty.
         Select Case SetType
             Case "MemoSearch"
                 DispSetFiles(SettingData.MemoSearchCondFolder, "*.sea")
@@ -51,9 +47,9 @@ Partial Public Class frmLoadSaveSetting
         If System.IO.Directory.Exists(sFolder) Then
             Dim dtUpdate As DateTime
             Dim dtCreate As DateTime
-            Dim i As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(sFolder)
+            Dim dirInfo As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(sFolder)
             Dim fileSetNames As System.IO.FileInfo()
-            fileSetNames = i.GetFiles(sExt)
+            fileSetNames = dirInfo.GetFiles(sExt)
 
             lblFolder.Text = sFolder
             lvSetName.Items.Clear()
@@ -88,7 +84,6 @@ Partial Public Class frmLoadSaveSetting
             If tboxSetName.Text = lvSetName.Items(i).Text Then
                 If MsgBox(tboxSetName.Text & " を上書きしてもいいですか？", _
                            vbQuestion + vbYesNo) = vbNo Then
-                    ' Answering No keeps the dialog open with nothing changed.
                     Exit Sub
                 End If
                 lvSetName.Items.RemoveAt(i)

@@ -15,7 +15,6 @@ Public Class frmReplace
 
         Dim mydata As String
         Dim stArr() As String
-        ' An item containing "|" comes back as separate entries on the next load.
         If SettingData.recentSearches <> "" Then
             stArr = Split(SettingData.recentSearches, "|")
             For Each mydata In stArr
@@ -42,7 +41,7 @@ Public Class frmReplace
         Me.Close()
 
     End Sub
-    Private Sub frmSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmReplace_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SaveText(comboxSearch, SettingData.recentSearches)
         SaveText(comboxReplace, SettingData.recentReplaces)
         OnReplaceWin = False
@@ -59,7 +58,6 @@ Public Class frmReplace
             saveString += mydata + "|" '入力値を取得
         Next
         If saveString <> "" Then
-            ' This drops the trailing separator. For items "a" and "b", "a|b|" becomes "a|b".
             saveString = Mid(saveString, 1, saveString.Length - 1)
         End If
     End Sub
@@ -75,14 +73,12 @@ Public Class frmReplace
 
         Dim selectButton As Button
         selectButton = sender
-        ' The values 4 and 2 are RichTextBoxFinds.MatchCase and WholeWord. Summed, both checked
-        ' gives 6.
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
         If selectButton.Name = "btnSearchDown" Then
             If Not SearchDown Then iFound = -2
@@ -119,9 +115,8 @@ Public Class frmReplace
                 Exit Sub
             End If
 
-            ' The flag &H10 is RichTextBoxFinds.Reverse, so Find returns the last match that lies
-            ' between 0 and the caret.
-            iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+            ' Reverse makes Find return the last match that lies between 0 and the caret.
+            iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
             If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
             If iFound = -1 Then
@@ -142,10 +137,10 @@ Public Class frmReplace
 
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
 
         If SearchDown Then
@@ -167,7 +162,7 @@ Public Class frmReplace
             If iStart = 0 Then
                 lblMess.Text = "これ以上、上には見つかりません。"
             Else
-                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
                 If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
 
                 If iFound = -1 Then
@@ -178,7 +173,6 @@ Public Class frmReplace
                 End If
             End If
         End If
-        ' This also runs when nothing was replaced.
         CType(rtboxContents.FindForm(), frmNewMemo).UnReDo_Enable() ' the editor that opened this window, not the default instance
     End Sub
 
@@ -193,10 +187,10 @@ Public Class frmReplace
         lblMess.Text = ""
         Dim searchOption As Integer
         If cboxMatchCase.Checked Then
-            searchOption += 4
+            searchOption += RichTextBoxFinds.MatchCase
         End If
         If cboxWholeWord.Checked Then
-            searchOption += 2
+            searchOption += RichTextBoxFinds.WholeWord
         End If
 
         Do
@@ -217,7 +211,7 @@ Public Class frmReplace
                     lblMess.Text = "これ以上、上には見つかりません。"
                     Exit Do
                 End If
-                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + &H10)
+                iFound = rtboxContents.Find(comboxSearch.Text, 0, iStart, searchOption + RichTextBoxFinds.Reverse)
                 If iFound >= 0 Then rtboxContents.Select(iFound, comboxSearch.Text.Length) ' Mono's Find does not select
                 If iFound = -1 Then
                     lblMess.Text = "これ以上、上には見つかりません。"

@@ -5,17 +5,12 @@ Public Class frmSearch
     Private iFound As Integer = -2
     Private SearchNext As Boolean
 
-    ''' <summary>
-    ''' OnSearchWin stays set while the dialog is open, and FormClosing clears it.
-    ''' </summary>
     Private Sub frmSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         OnSearchWin = True
         Dim searchword As String
 
         '前回検索語句の復元
         If Not SettingData.recentFindTexts = "" Then
-            ' History is stored comma-joined, so a term containing a comma comes back as separate
-            ' items.
             Dim resultarray() As String = Split(SettingData.recentFindTexts, ",")
             For Each searchword In resultarray
                 comboxFindText.Items.Add(searchword)
@@ -42,10 +37,6 @@ Public Class frmSearch
         OnSearchWin = False
     End Sub
 
-    ''' <summary>
-    ''' ByRef writes the joined string back into the passed setting. Items "a" and "b" build "a,b,"
-    ''' and the trailing comma is cut to give "a,b".
-    ''' </summary>
     Private Sub SaveText(ByVal comboxX As ComboBox, ByRef saveString As String)
         If comboxX.Items.Count > 0 Then
             Dim searchword As String
@@ -76,19 +67,17 @@ Public Class frmSearch
         'curent buttonを取得
         Dim btn As Button = CType(sender, Button)
 
-        ' These RichTextBoxFinds values are summed into one flag set: 4 is MatchCase and 2 is
-        ' WholeWord.
-        If cboxMatchCase.Checked Then iSearchOptions += 4
-        If cboxWholeWord.Checked Then iSearchOptions += 2
+        If cboxMatchCase.Checked Then iSearchOptions += RichTextBoxFinds.MatchCase
+        If cboxWholeWord.Checked Then iSearchOptions += RichTextBoxFinds.WholeWord
 
         If btn.Name = "btnSearchDown" Then
 
             'Down Search
             If rtboxContents.SelectedText.Length = 0 Then
-                ' With a selection, the search starts after it so the same match is not found
-                ' again.
                 iStart = rtboxContents.SelectionStart
             Else
+                ' With a selection, the search starts after it so the same match is not found
+                ' again.
                 iStart = rtboxContents.SelectionStart + rtboxContents.SelectedText.Length
             End If
 
@@ -118,11 +107,11 @@ Public Class frmSearch
                 Exit Sub
             End If
             If SettingData.Sel_search2 Then
-                ' Adding 16 sets Reverse. The range ends at the selection start, so the current
-                ' match is skipped and the nearest hit above it is found.
-                iFound = rtboxContents.Find(comboxFindText2.Text, 0, iStart, iSearchOptions + 16)
+                ' The range ends at the selection start, so the current match is skipped and the
+                ' nearest hit above it is found.
+                iFound = rtboxContents.Find(comboxFindText2.Text, 0, iStart, iSearchOptions + RichTextBoxFinds.Reverse)
             Else
-                iFound = rtboxContents.Find(comboxFindText.Text, 0, iStart, iSearchOptions + 16)
+                iFound = rtboxContents.Find(comboxFindText.Text, 0, iStart, iSearchOptions + RichTextBoxFinds.Reverse)
             End If
             If iFound >= 0 Then rtboxContents.Select(iFound, If(SettingData.Sel_search2, comboxFindText2, comboxFindText).Text.Length) ' Mono's Find does not select
             If iFound = -1 Then
