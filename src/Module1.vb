@@ -32,7 +32,7 @@ Public Module Module1
     Public OnSearchWin As Boolean
     Public OnReplaceWin As Boolean
     Public OnMemoSearching As Boolean
-    Public OnSkipTagChange As Boolean
+    Public OnSkipTabChange As Boolean
 
     ' メモ検索条件------------------
     Public MemoSearchTitleSub As String

@@ -404,7 +404,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub TabConMain_Selected(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabConMain.Selected
-        If OnSkipTagChange Then Exit Sub
+        If OnSkipTabChange Then Exit Sub
 
         Me.handleTabChanged()
     End Sub

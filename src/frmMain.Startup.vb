@@ -211,9 +211,9 @@ Partial Public Class frmMain
         'ファイルが上手く取得できない問題の暫定対策
         If Directory.Exists(SettingData.DataFolder) Then
             '----> Ver 1.9.7.1
-            OnSkipTagChange = True
+            OnSkipTabChange = True
             CreateMemos()
-            OnSkipTagChange = False
+            OnSkipTabChange = False
             '<---- Ver 1.9.7.1
         End If
         '<---- Ver 1.1.0

@@ -1422,9 +1422,9 @@ Next_searchSTR:
 
         For i = 0 To frmMain.TabConMain.TabPages.Count - 1
             If frmMain.TabConMain.TabPages(i).Text = tmpCateg Then       '2010.07.02
-                ' OnSkipTagChange stays True until the item has been selected at the end of this
+                ' OnSkipTabChange stays True until the item has been selected at the end of this
                 ' method.
-                OnSkipTagChange = True
+                OnSkipTabChange = True
                 frmMain.TabConMain.SelectTab(i)
                 ' Lets the tab switch finish before the item is selected.
                 Application.DoEvents()
@@ -1445,7 +1445,7 @@ Next_searchSTR:
             End If
         Next
         lvResult.Focus()
-        OnSkipTagChange = False
+        OnSkipTabChange = False
     End Sub
 
     Private Sub comboxAlltags_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboxAlltags.SelectedIndexChanged
